@@ -1,0 +1,116 @@
+Imports System.Drawing.Drawing2D
+Imports System.ComponentModel
+
+''' <summary>
+''' 带标题的Panel
+''' </summary>
+public class TitledIconPanel
+    ' 笔刷
+    private textBrush as new SolidBrush( ColorTranslator.FromHtml("#00A0E9"))
+    ' 资源 
+    private resources as New ComponentModel.ComponentResourceManager(GetType(TitledIconPanel))
+    ' 图像
+    private canvas as Bitmap
+    ' 画图
+    private canvasGraphics as Graphics
+    ' 图标
+    private iconBitmap as Bitmap
+
+    ''' <summary>
+    ''' 构造函数
+    ''' </summary>
+    public sub new()
+        InitializeComponent
+        init
+    end sub
+
+    private sub init()
+        ' The canvas matches the control size; Bitmap throws ArgumentException for a zero width or
+        ' height.
+        canvas = new Bitmap( me.Size.Width , me.Size.Height  )
+        canvasGraphics = Graphics.FromImage( canvas )
+    end sub
+
+    ''' <summary>
+    ''' 大小改变时
+    ''' </summary>
+    protected Overrides Sub OnResize(ByVal e as EventArgs)
+        ' The old canvas is disposed before it is replaced; the new one holds only the icon, and
+        ' the title reappears on the next Text change.
+        Me.canvas.Dispose
+        Me.canvas = new Bitmap(me.Size.Width , me.Size.Height)
+        Me.canvasGraphics = Graphics.FromImage(Me.canvas)
+        If iconBitmap IsNot Nothing Then
+            ' Icon 12 px from the left, vertically centred: panel height 40 and icon 16 gives y =
+            ' 12.
+            Me.canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
+        End If
+    end sub
+
+    ''' <summary>
+    ''' 文本改变时
+    ''' </summary>
+    protected overrides sub OnTextChanged(byval e as EventArgs)
+        Dim g as Graphics = CreateGraphics
+        ' Text is centred in the area right of x = 35, which leaves room for the icon.
+        Dim rect As new RectangleF(35, 0, Me.Width - 35, Me.Height)
+        Dim sf As New StringFormat
+        sf.Alignment = StringAlignment.Center
+        sf.LineAlignment = StringAlignment.Center
+        ' Drawn onto the canvas only; it reaches the screen on the next paint.
+        canvasGraphics.DrawString(me.Text, me.Font, textBrush, rect, sf)
+    end sub
+
+    ''' <summary>
+    ''' 重绘时
+    ''' </summary>
+    protected overrides sub OnPaint(byval e as PaintEventArgs)
+        e.Graphics.DrawImage(canvas, 0, 0, canvas.Width, canvas.Height)
+    end sub
+
+    ''' <summary>
+    ''' 鼠标按下时
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e as MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            ' These keys must exist in this control's resource file.
+            me.BackgroundImage = CType(resources.GetObject("PressImage"), Image)
+        end if
+    end sub
+
+    ''' <summary>
+    ''' 鼠标移入时
+    ''' </summary>
+    protected overrides sub OnMouseEnter(byval e as EventArgs)
+        me.BackgroundImage = CType(resources.GetObject ("UpImage"), Image)
+    end sub
+
+    ''' <summary>
+    ''' 鼠标移出时
+    ''' </summary>
+    protected overrides sub OnMouseLeave(byval e as EventArgs)
+        me.BackgroundImage = CType(resources.GetObject("Image"), Image)
+    end sub
+
+    protected overrides sub OnMouseUp(byval e as MouseEventArgs)
+        if e.Button = Windows.Forms.MouseButtons.Left then
+            me.BackgroundImage = CType(resources.GetObject ("Image"), Image)
+        end if
+    end sub
+
+    ''' <summary>
+    ''' Icon属性
+    ''' </summary>
+    <Category("Appearance"), Description("Icon image.")> _
+    public Property IconImage As Bitmap
+       Get
+           Return iconBitmap
+       End Get
+       Set (ByVal value As Bitmap)
+            iconBitmap = value
+            ' Drawn at once; assigning Nothing throws here because Height is read.
+            canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
+       End Set
+    End Property
+
+End Class
