@@ -197,10 +197,10 @@ Public Class BeadLayoutPrintForm
         ' ビーズ模様の描画
         For Each ptTray In ptsTray.Canvas.Dimples
             ' Transparent beads get neither a fill nor an outline.
-            If ptTray.PointColor <> Color.Transparent Then
+            If ptTray.BeadColor <> Color.Transparent Then
 
                 'transparentでない場合のみ描画、描画する行の偶数奇数判断
-                If (ptTray.PointRow Mod 2) = 0 Then
+                If (ptTray.Row Mod 2) = 0 Then
                     singlDrawPointOffset = singlDrawPointX
                 Else
                     singlDrawPointOffset = singlStartRowPoint
@@ -208,8 +208,8 @@ Public Class BeadLayoutPrintForm
 
                 ' Each bead is a 3 mm circle. For the top tray in triangle layout, row 0 column 0
                 ' lands at x = 92 + 22.5 + 1 = 115.5 and y = 30 + 20.12.
-                e.Graphics.FillEllipse(New SolidBrush(ptTray.PointColor), ptsTray.PreviewBounds.Left + ptTray.PointColmn * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.PointRow * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
-                e.Graphics.DrawEllipse(pnPointCircle, ptsTray.PreviewBounds.Left + ptTray.PointColmn * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.PointRow * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                e.Graphics.FillEllipse(New SolidBrush(ptTray.BeadColor), ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                e.Graphics.DrawEllipse(pnPointCircle, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
 
             End If
         Next ptTray
@@ -281,17 +281,17 @@ Public Class BeadLayoutPrintForm
         End With
 
         For Each ptCircle In ptsTray.Canvas.Dimples
-            If ptCircle.PointColor <> Color.Transparent Then
+            If ptCircle.BeadColor <> Color.Transparent Then
                 ' 座標を移動
-                matrix.RotateAt(360.0F * (ptCircle.PointColmn - 1 + fCircleLayouts(ptCircle.PointRow, 1)) / Math.Max(fCircleLayouts(ptCircle.PointRow, 0), 1.0F), points)
+                matrix.RotateAt(360.0F * (ptCircle.Column - 1 + fCircleLayouts(ptCircle.Row, 1)) / Math.Max(fCircleLayouts(ptCircle.Row, 0), 1.0F), points)
                 e.Graphics.Transform = matrix
 
                 ' 点の描画
-                e.Graphics.FillEllipse(New SolidBrush(ptCircle.PointColor), points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.PointRow * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
-                e.Graphics.DrawEllipse(pnPointCircle, points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.PointRow * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                e.Graphics.FillEllipse(New SolidBrush(ptCircle.BeadColor), points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.Row * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                e.Graphics.DrawEllipse(pnPointCircle, points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.Row * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
 
                 ' 座標を移動
-                matrix.RotateAt(-(360.0F * (ptCircle.PointColmn - 1 + fCircleLayouts(ptCircle.PointRow, 1))) / Math.Max(fCircleLayouts(ptCircle.PointRow, 0), 1.0F), points)
+                matrix.RotateAt(-(360.0F * (ptCircle.Column - 1 + fCircleLayouts(ptCircle.Row, 1))) / Math.Max(fCircleLayouts(ptCircle.Row, 0), 1.0F), points)
             End If
         Next ptCircle
 

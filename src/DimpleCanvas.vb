@@ -91,6 +91,102 @@ Public Class DimpleCanvas
     Private Sub BuildCustom()
     End Sub
 
+    ''' <summary>
+    ''' Lays out the Column x Row grid that WriteFile stores for the shape at a pitch of _margin,
+    ''' centred on the tray; triangle rows form a hex lattice, even rows half a pitch to the right.
+    ''' </summary>
+    Private Sub BuildGrid(ByVal shape As String)
+        Dim columns, rows As Integer
+        Dim rowPitch As Single = _margin
+        Dim stagger As Single = 0
+        Select Case shape
+            Case "square" : columns = 21 : rows = 21
+            Case "square-plate" : columns = 22 : rows = 22
+            Case "triangle" : columns = 21 : rows = 23
+            Case "triangle-plate" : columns = 22 : rows = 28
+        End Select
+        If shape.StartsWith("triangle") Then
+            rowPitch = CSng(_margin * Math.Sin(Math.PI / 3))
+            stagger = _margin / 2
+        End If
+        Dim centre As Single = CentreGrid()
+        Dim left As Single = centre - ((columns - 1) * _margin + stagger) / 2
+        Dim top As Single = centre - (rows - 1) * rowPitch / 2
+        For r As Integer = 0 To rows - 1
+            For c As Integer = 0 To columns - 1
+                AddDimple(c, r, left + c * _margin + If(r Mod 2 = 0, stagger, 0), top + r * rowPitch)
+            Next
+        Next
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' The rings of the circle layout in xmlLayouts.xml: ring r lies r pitches from the centre,
+    ''' and bead c of it at the angle PrintHalfCircle prints it at.
+    ''' </summary>
+    Private Sub BuildCircle()
+        Dim centre As Single = CentreGrid()
+        Dim layouts As New Xml.XmlDocument
+        layouts.Load(Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("PrileVan.xmlLayouts.xml"))
+        Dim r As Integer = 0
+        For Each ring As Xml.XmlElement In layouts.SelectNodes("/Layouts/Layout[@type='circle']/rows/row")
+            Dim count As Integer = CInt(ring.InnerText)
+            For c As Integer = 0 To count - 1
+                Dim angle As Double = 2 * Math.PI * ((c - 1) + CSng(ring.GetAttribute("start"))) / Math.Max(count, 1)
+                AddDimple(c, r, CSng(centre + r * _margin * Math.Sin(angle)), CSng(centre - r * _margin * Math.Cos(angle)))
+            Next
+            r += 1
+        Next
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' The grids are laid out in a square of 21 pitches centred on the tray, so that the
+    ''' rotation centre is the tray's centre; returns that centre.
+    ''' </summary>
+    Private Function CentreGrid() As Single
+        _canvasSize = New Size(CInt(_margin * 21), CInt(_margin * 21))
+        _offset = (_tray.Width - _canvasSize.Width) / 2.0F
+        Return _offset + _canvasSize.Width / 2.0F
+    End Function
+
+    ''' <summary>
+    ''' Adds an empty dimple centred on (x, y), drawn as empty dimples are.
+    ''' </summary>
+    Private Sub AddDimple(ByVal column As Integer, ByVal row As Integer, ByVal x As Single, ByVal y As Single)
+        Dim item As New Bead
+        item.Column = column
+        item.Row = row
+        item.Bounds = New RectangleF(x - _margin * 0.4F, y - _margin * 0.4F, _margin * 0.8F, _margin * 0.8F)
+        item.HitPath = New GraphicsPath
+        item.HitPath.AddEllipse(item.Bounds)
+        _dimples.Add(item)
+        _bufferGraphics.DrawEllipse(_emptyPen, item.Bounds)
+    End Sub
+
+    ''' <summary>
+    ''' The drag that HandleMouseDown starts carries the paint colour; each dimple it passes
+    ''' over takes that colour.
+    ''' </summary>
+    Public Sub HandleDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
+        If Not e.Data.GetDataPresent(GetType(Color)) Then Exit Sub
+        e.Effect = DragDropEffects.Move
+        Dim pt As Point = Me.PointToClient(New Point(e.X, e.Y))
+        For Each item As Bead In _dimples
+            If item.HitPath.IsVisible(pt) Then
+                item.BeadColor = CType(e.Data.GetData(GetType(Color)), Color)
+                _bufferGraphics.SmoothingMode = SmoothingMode.None
+                _bufferGraphics.FillEllipse(Brushes.White, item.ClearBounds)
+                _bufferGraphics.SmoothingMode = _smoothing
+                _bufferGraphics.FillEllipse(New SolidBrush(item.BeadColor), item.Bounds)
+                _bufferGraphics.DrawEllipse(_highlightPen, item.Bounds)
+                Me.Refresh()
+                _tray.IsDirty = True
+                Exit For
+            End If
+        Next
+    End Sub
+
     Public ReadOnly Property CanvasSize() As Size
         Get
             Return _canvasSize
@@ -108,7 +204,7 @@ Public Class DimpleCanvas
                 Case MouseButtons.Right
                     paintColor = Color.Transparent
                 Case MouseButtons.Left
-                    paintColor = ApplicationHost.MainForm.DesignPanel.SelectedColor
+                    paintColor = ApplicationHost.MainForm.PenColor
                 Case Else
                     Exit Sub
             End Select

@@ -5,6 +5,18 @@ Partial Public Class LicenseForm
         InitializeComponent()
 
         AddHandler Me.btnOK.Click, New System.EventHandler(AddressOf Me.OnOkClick)
+        ' Mono closes a modal form as soon as a button sets its DialogResult, before Click runs,
+        ' so OK leaves the result to OnOkClick.
+        Me.btnOK.DialogResult = Windows.Forms.DialogResult.None
+    End Sub
+
+    ' OK closes the dialog only when the licence check accepts the code; a refused code keeps it open.
+    Public Sub OnOkClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If LicenseCheck.IsValid(Me.txtLicense.Text) Then
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+        Else
+            MessageBox.Show("ライセンスコードが正しくありません。", "ライセンス登録", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
     End Sub
 
     Public Sub OnPasteClick(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -143,7 +143,7 @@ Partial Public Class MainForm
                     For Each p As Bead In Me.trayCurrent._dimpleCanvas.Dimples
                         ' A bead position outside the stored bitmap makes GetPixel throw, which
                         ' also goes to the failure path.
-                        p.mColor = beadMap.GetPixel(p.mX, p.mY)
+                        p.BeadColor = beadMap.GetPixel(p.Column, p.Row)
                     Next
                 End With
 
@@ -266,13 +266,12 @@ Partial Public Class MainForm
                     imH = 11
             End Select
 
-            ' In this pixel format each channel keeps 5 bits and alpha is only on or off. A colour
-            ' can therefore come back slightly different after saving and reopening.
-            map = New Bitmap(imW, imH, System.Drawing.Imaging.PixelFormat.Format16bppArgb1555)
+            ' Each channel and alpha keep their full 8 bits, so a colour comes back as it was saved.
+            map = New Bitmap(imW, imH, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             For Each p As Bead In Me.trayCurrent._dimpleCanvas.Dimples
-                ' Every bead's mX, mY must lie inside imW x imH for its tray type, e.g. 0..62 by
+                ' Every bead's Column, Row must lie inside imW x imH for its tray type, e.g. 0..62 by
                 ' 0..10 for "circle". Otherwise SetPixel throws.
-                map.SetPixel(p.mX, p.mY, p.mColor)
+                map.SetPixel(p.Column, p.Row, p.BeadColor)
             Next
 
             Dim fs As New IO.FileStream(path, FileMode.OpenOrCreate, FileAccess.Write)
@@ -307,7 +306,7 @@ Partial Public Class MainForm
     Dim maskpath As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
 
     Public Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs)
-        Dim f As New StartupDialog
+        Dim f As New LicenseForm
         ' Cancelling the startup dialog ends the application before any frame or file is set up.
         If f.ShowDialog() = DialogResult.Cancel Then
             f.Dispose()

@@ -213,25 +213,25 @@ Partial Public Class PrintLayoutForm
         End Select
 
         For Each el In oParent.Canvas.Dimples
-            If el.Color <> Color.Transparent Then
+            If el.BeadColor <> Color.Transparent Then
 
                 ' Even rows take the left margin and odd rows the right, which staggers alternate
                 ' rows.
-                If el.RowNo Mod 2 = 0 Then
+                If el.Row Mod 2 = 0 Then
                     n = dblMarginLeft
                 Else
                     n = dblMarginRight
                 End If
 
                 ' The bead diameter here is a literal 5, so only the spacing follows dblBdSize.
-                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.Color), _
-                                       oParent.PreviewBounds.Left + (el.ColNo * Me.dblBdSize) + n + 1, _
-                                       oParent.PreviewBounds.Top + ((el.RowNo * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
+                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.BeadColor), _
+                                       oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
+                                       oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
                                        5, 5)
 
                 e.Graphics.DrawEllipse(Me.brsElParts, _
-                                       oParent.PreviewBounds.Left + (el.ColNo * Me.dblBdSize) + n + 1, _
-                                       oParent.PreviewBounds.Top + ((el.RowNo * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
+                                       oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
+                                       oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
                                        5, 5)
 
             End If
@@ -286,20 +286,20 @@ Partial Public Class PrintLayoutForm
         End With
 
         For Each el In oParent.Canvas.Dimples
-            If el.Color <> Color.Transparent Then
+            If el.BeadColor <> Color.Transparent Then
 
-                ' Angle = 360 × ((ColNo − 1) + start) / count, so with count 12 and start 0.5,
+                ' Angle = 360 × ((Column − 1) + start) / count, so with count 12 and start 0.5,
                 ' column 1 sits at 15° and column 3 at 75°. Max(count, 1) keeps a row with a zero
                 ' count from dividing by zero.
-                matWorld.RotateAt((360 * ((el.ColNo - 1) + rowTable(el.RowNo, 1))) / System.Math.Max(rowTable(el.RowNo, 0), 1), startPos)
+                matWorld.RotateAt((360 * ((el.Column - 1) + rowTable(el.Row, 1))) / System.Math.Max(rowTable(el.Row, 0), 1), startPos)
                 e.Graphics.Transform = matWorld
                 ' Row 0 sits on the tray centre and each later row is one bead pitch (5 mm)
                 ' further out before rotation.
-                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.Color), startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.RowNo * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
-                e.Graphics.DrawEllipse(Me.brsElParts, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.RowNo * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
+                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.BeadColor), startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
+                e.Graphics.DrawEllipse(Me.brsElParts, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
                 ' Undoes this bead's rotation, so each bead is turned from the unrotated matrix
                 ' rather than piling onto the previous bead's angle.
-                matWorld.RotateAt(-(360 * ((el.ColNo - 1) + rowTable(el.RowNo, 1))) / System.Math.Max(rowTable(el.RowNo, 0), 1), startPos)
+                matWorld.RotateAt(-(360 * ((el.Column - 1) + rowTable(el.Row, 1))) / System.Math.Max(rowTable(el.Row, 0), 1), startPos)
 
             End If
         Next

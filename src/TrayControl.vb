@@ -31,6 +31,38 @@ Public Class TrayControl
         InitializeTray(str)
     End Sub
 
+    Private Sub InitializeTray(ByVal typ As String)
+        _borderPen = New Pen(ColorTranslator.FromHtml("#73CBD6"), 3)
+        _fillBrush = New SolidBrush(Color.White)
+        CreateTray(typ)
+        HandleSizeChanged(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Makes this a fresh, unturned tray of the given type; the old canvas and its beads go.
+    ''' </summary>
+    Public Sub InitWithTrayType(ByVal typ As String)
+        Me.Controls.Remove(Me._dimpleCanvas)
+        Me._dimpleCanvas.Dispose()
+        CreateTray(typ)
+        HandleSizeChanged(Me, EventArgs.Empty)
+        _trayAngle = 0
+        trayEarControl.Rotation = 0
+    End Sub
+
+    ''' <summary>
+    ''' The border runs 1 px inside the outline that CreateTray clips to.
+    ''' </summary>
+    Public Sub HandleSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Select Case _trayType
+            Case "triangle-plate", "square-plate"
+                _trayBounds = New RectangleF(18, 18, Me.Width - 36, Me.Height - 36)
+            Case Else
+                _trayBounds = New RectangleF(1, 1, Me.Width - 2, Me.Height - 2)
+        End Select
+        Me.Invalidate()
+    End Sub
+
     Private Sub CreateTray(ByVal typ As String)
         _trayType = typ
 

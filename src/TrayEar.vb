@@ -9,6 +9,8 @@ public class TrayEar
     ''' 构造函数
     ''' </summary>
     public sub new()
+        ' The pen, matrix and path must exist before InitializeComponent sizes the control.
+        MyInit
         InitializeComponent
 
         ' 添加任何初始化在InitializeComponent调用后
@@ -16,6 +18,31 @@ public class TrayEar
     end sub
 
     private sub MyInit()
+        linePen = new Pen(Color.LightGray, 1)
+        rotateMatrix = new Matrix
+        gpPath = new GraphicsPath
+    end sub
+
+    ' 边缘的宽度
+    private const RimWidth as Integer = 20
+
+    ''' <summary>
+    ''' Only the rim and the two ears, turned with the tray, take the mouse; the dimples inside
+    ''' the rim get it.
+    ''' </summary>
+    private sub SetRimRegion()
+        gpPath.Reset
+        gpPath.AddEllipse(0, 0, me.Width, me.Height)
+        dim rgn as new Region(gpPath)
+        gpPath.Reset
+        gpPath.AddEllipse(RimWidth, RimWidth, me.Width - RimWidth * 2, me.Height - RimWidth * 2)
+        rgn.Exclude(gpPath)
+        gpPath.Reset
+        gpPath.AddEllipse(new Rectangle(me.Width - 32, me.Height / 2 - 20, 30, 40))
+        gpPath.AddEllipse(new Rectangle(4, me.Height / 2 - 20, 30, 40))
+        gpPath.Transform(rotateMatrix)
+        rgn.Union(gpPath)
+        me.Region = rgn
     end sub
 
     ' 角度
@@ -83,11 +110,17 @@ public class TrayEar
                 .DrawEllipse(New Pen(Color.Black, 2), _
                     New Rectangle(-(Me.Width / 2) + 4, -20, 30, 40))
             end with
+            SetRimRegion
             me.Refresh
         end set
     end property
 
     public  sub HandleSizeChanged(byval sender as object, byval e as EventArgs)
+        ' The canvas follows the size and is drawn again at the tray's angle.
+        if me.Width = 0 orelse me.Height = 0 then exit sub
+        canvas = new Bitmap(me.Width, me.Height)
+        canvasGraphics = Graphics.FromImage(canvas)
+        if parentTray is nothing then Rotation = 0 else Rotation = parentTray.TrayAngle
     end sub
 
     ''' <summary>
@@ -100,7 +133,7 @@ public class TrayEar
     public sub HandleDragEnter(byval sender as object, byval e as system.Windows.Forms.DragEventArgs)
         dim iData as IDataObject = e.Data
         dim iPoint as new Point(0, 0)
-        if iData.GetDataPresent(iPoint.GetType) then
+        if iData.GetDataPresent(GetType(Double)) then
             e.Effect = DragDropEffects.Move
         end if
     end sub
@@ -139,6 +172,6 @@ public class TrayEar
     end sub
 
     public sub HandleLoad(byval sender as object, byval e as EventArgs)
-
+        parentTray = CType(me.Parent, TrayControl)
     end sub
 end class

@@ -1,4 +1,4 @@
-namespace BeadDesigner
+Namespace Global.BeadDesigner
 partial public class TitledIconPanel
     inherits System.Windows.Forms.Panel
 
@@ -9,6 +9,11 @@ partial public class TitledIconPanel
             components.Dispose
         end if
         MyBase.Dispose(disposing)
+    end sub
+
+    private sub InitializeComponent()
+        components = new System.ComponentModel.Container()
+        me.DoubleBuffered = true
     end sub
 end class
 end namespace

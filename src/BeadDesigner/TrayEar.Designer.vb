@@ -1,4 +1,4 @@
-namespace BeadDesigner
+Namespace Global.BeadDesigner
 partial public class TrayEar
     inherits system.Windows.Forms.UserControl
 

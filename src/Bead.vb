@@ -1,0 +1,28 @@
+Imports System.Drawing.Drawing2D
+
+''' <summary>
+''' One dimple of a tray: its place in the grid (Column, Row, the pixel that WriteFile stores)
+''' and its colour, Color.Transparent while empty.
+''' </summary>
+Public Class Bead
+    Public Property Column As Integer
+    Public Property Row As Integer
+    Public Property BeadColor As Color = Color.Transparent
+    ''' <summary>
+    ''' Where the dimple is drawn before rotation; the canvas draws under its rotation matrix.
+    ''' </summary>
+    Public Property Bounds As RectangleF
+    ''' <summary>
+    ''' The dimple's outline in control coordinates; the canvas turns it with the tray.
+    ''' </summary>
+    Public Property HitPath As GraphicsPath
+
+    ''' <summary>
+    ''' Bounds widened by the outline pen, so that erasing leaves no fringe.
+    ''' </summary>
+    Public ReadOnly Property ClearBounds() As RectangleF
+        Get
+            Return RectangleF.Inflate(Bounds, 2, 2)
+        End Get
+    End Property
+End Class
