@@ -199,6 +199,8 @@ Public Class DimpleCanvas
     ''' </summary>
     Public Sub HandleMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim paintColor As Color
+        ' A press on the rim or the ears turns the tray instead (TrayControl hands it to the ear).
+        If _tray.IsOnRim(e.Location) Then Exit Sub
         Try
             Select Case e.Button
                 Case MouseButtons.Right

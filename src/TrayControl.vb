@@ -36,6 +36,22 @@ Public Class TrayControl
         _fillBrush = New SolidBrush(Color.White)
         CreateTray(typ)
         HandleSizeChanged(Me, EventArgs.Empty)
+        ' The canvas lies over the ear and hands it the mouse on the rim and the ears.
+        Me._dimpleCanvas.BringToFront()
+        AddHandler Me._dimpleCanvas.MouseDown, AddressOf HandleCanvasMouseDown
+        AddHandler Me._dimpleCanvas.DragEnter, AddressOf trayEarControl.HandleDragEnter
+        AddHandler Me._dimpleCanvas.DragOver, AddressOf trayEarControl.HandleDragOver
+    End Sub
+
+    ''' <summary>
+    ''' True where the ear shows: on the rim and the ears of a tray that has them.
+    ''' </summary>
+    Friend Function IsOnRim(ByVal pt As Point) As Boolean
+        Return trayEarControl.Visible AndAlso trayEarControl.Region.IsVisible(pt)
+    End Function
+
+    Private Sub HandleCanvasMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If IsOnRim(e.Location) Then trayEarControl.HandleMouseDown(sender, e)
     End Sub
 
     ''' <summary>
@@ -44,8 +60,7 @@ Public Class TrayControl
     Public Sub InitWithTrayType(ByVal typ As String)
         Me.Controls.Remove(Me._dimpleCanvas)
         Me._dimpleCanvas.Dispose()
-        CreateTray(typ)
-        HandleSizeChanged(Me, EventArgs.Empty)
+        InitializeTray(typ)
         _trayAngle = 0
         trayEarControl.Rotation = 0
     End Sub

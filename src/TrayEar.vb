@@ -27,8 +27,8 @@ public class TrayEar
     private const RimWidth as Integer = 20
 
     ''' <summary>
-    ''' Only the rim and the two ears, turned with the tray, take the mouse; the dimples inside
-    ''' the rim get it.
+    ''' The ear's shape: the rim and the two ears, turned with the tray. Only there does it
+    ''' show and take the mouse; the dimples inside the rim get it.
     ''' </summary>
     private sub SetRimRegion()
         gpPath.Reset
@@ -37,12 +37,25 @@ public class TrayEar
         gpPath.Reset
         gpPath.AddEllipse(RimWidth, RimWidth, me.Width - RimWidth * 2, me.Height - RimWidth * 2)
         rgn.Exclude(gpPath)
-        gpPath.Reset
-        gpPath.AddEllipse(new Rectangle(me.Width - 32, me.Height / 2 - 20, 30, 40))
-        gpPath.AddEllipse(new Rectangle(4, me.Height / 2 - 20, 30, 40))
-        gpPath.Transform(rotateMatrix)
-        rgn.Union(gpPath)
+        ' Each ear with its 2 px outline.
+        for each earX as Integer in new Integer() {me.Width - 34, 2}
+            gpPath.Reset
+            gpPath.AddEllipse(new Rectangle(earX, me.Height / 2 - 22, 34, 44))
+            gpPath.Transform(rotateMatrix)
+            rgn.Union(gpPath)
+        next
         me.Region = rgn
+    end sub
+
+    ''' <summary>
+    ''' The tray's canvas lies over the ear (a window shows nothing of its siblings through its
+    ''' transparent parts), so the rim and the ears are painted on the tray beneath it.
+    ''' </summary>
+    private sub PaintOnTray(byval sender as object, byval e as PaintEventArgs)
+        if not me.Visible then exit sub
+        e.Graphics.SetClip(me.Region, CombineMode.Intersect)
+        e.Graphics.DrawImage(canvas, 0, 0, canvas.Width, canvas.Height)
+        e.Graphics.ResetClip
     end sub
 
     ' 角度
@@ -112,6 +125,7 @@ public class TrayEar
             end with
             SetRimRegion
             me.Refresh
+            if parentTray isnot nothing then parentTray.Refresh
         end set
     end property
 
@@ -173,5 +187,6 @@ public class TrayEar
 
     public sub HandleLoad(byval sender as object, byval e as EventArgs)
         parentTray = CType(me.Parent, TrayControl)
+        AddHandler parentTray.Paint, AddressOf PaintOnTray
     end sub
 end class
