@@ -7,7 +7,19 @@ Imports System.Drawing.Drawing2D
 Public Class Bead
     Public Property Column As Integer
     Public Property Row As Integer
-    Public Property BeadColor As Color = Color.Transparent
+    Private _beadColor As Color = Color.Transparent
+    ''' <summary>
+    ''' A colour read back from a file's pixel is never equal to Color.Transparent, so any fully
+    ''' transparent colour is kept as Color.Transparent: the dimple counts as empty.
+    ''' </summary>
+    Public Property BeadColor() As Color
+        Get
+            Return _beadColor
+        End Get
+        Set(ByVal value As Color)
+            _beadColor = If(value.A = 0, Color.Transparent, value)
+        End Set
+    End Property
     ''' <summary>
     ''' Where the dimple is drawn before rotation; the canvas draws under its rotation matrix.
     ''' </summary>
