@@ -329,6 +329,8 @@ Public Class BeadLayoutPrintForm
                 ' The chosen printer is copied onto the document before Print. Otherwise the
                 ' default printer would be used.
                 pdPrint.PrinterSettings = pdialogPrint.PrinterSettings
+                ' Mono's preview leaves its own controller on the document, which prints nothing.
+                pdPrint.PrintController = New StandardPrintController()
                 pdPrint.Print()
             Catch ex As Exception
                 ' Any exception during printing shows only this generic message.

@@ -332,6 +332,8 @@ Partial Public Class PrintLayoutForm
             ' The dialog's printer choice is copied across before printing.
             Me.pdShortCut.PrinterSettings = Me.dlgShortCut.PrinterSettings
 
+            ' Mono's preview leaves its own controller on the document, which prints nothing.
+            Me.pdShortCut.PrintController = New StandardPrintController()
             Me.pdShortCut.Print()
         Catch ex As Exception
             MessageBox.Show("印刷に失敗しました。", "印刷エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
