@@ -1,0 +1,115 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program as its user does: starts it, answers its modal windows in turn and
+''' pumps its messages while waiting.
+''' </summary>
+Friend Module Ui
+    ''' <summary>
+    ''' The modal windows answered so far, as "TypeName: Text".
+    ''' </summary>
+    Friend ReadOnly Answered As New List(Of String)
+
+    ''' <summary>
+    ''' Runs action while each modal window that opens gets the next of answers; one that opens
+    ''' with no answer left is cancelled, so that a test fails instead of hanging.
+    ''' </summary>
+    Friend Sub Answering(ByVal action As Action, ByVal ParamArray answers As Action(Of Form)())
+        Dim queue As New Queue(Of Action(Of Form))(answers)
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim timer As New Timer With {.Interval = 150}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If handled.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+                    handled.Add(f)
+                    Answered.Add(f.GetType().Name & ": " & f.Text)
+                    If queue.Count > 0 Then queue.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
+                    Exit For
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    Friend ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
+    Friend ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
+
+    ''' <summary>
+    ''' Starts the program with args through its application framework, answers the licence
+    ''' dialog with OK (as a test may), runs body on the main window and closes it unsaved.
+    ''' </summary>
+    Friend Sub RunProgram(ByVal args As String(), ByVal body As Action(Of MainForm), Optional ByVal licence As Action(Of Form) = Nothing)
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 150}
+        AddHandler timer.Tick,
+            Sub()
+                ' The window is ready once its Load has drawn the frame, behind the licence dialog.
+                Dim main As MainForm = ApplicationHost.AppInstance.OpenForms.OfType(Of MainForm)().FirstOrDefault()
+                If main Is Nothing OrElse Field(Of Bitmap)(main, "ct") Is Nothing Then Exit Sub
+                timer.Stop()
+                Try
+                    body(main)
+                Catch ex As Exception
+                    failure = ex
+                End Try
+                If Not main.IsDisposed Then
+                    TrayOf(main).IsDirty = False
+                    main.Close()
+                End If
+            End Sub
+        Answering(Sub()
+                      timer.Start()
+                      ApplicationHost.AppInstance.Run(args)
+                  End Sub, If(licence, Ok))
+        timer.Dispose()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Friend Sub RunProgram(ByVal body As Action(Of MainForm))
+        RunProgram(New String() {}, body)
+    End Sub
+
+    ''' <summary>
+    ''' Pumps messages until condition holds or ms pass; returns the condition.
+    ''' </summary>
+    Friend Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
+        Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        While Not condition() AndAlso watch.ElapsedMilliseconds < ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    ''' <summary>
+    ''' A private field of the program's window or control, as its designer named it.
+    ''' </summary>
+    Friend Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Return CType(owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), T)
+    End Function
+
+    Friend Function TrayOf(ByVal main As MainForm) As TrayControl
+        Return Field(Of TrayControl)(main, "trayCurrent")
+    End Function
+
+    ''' <summary>
+    ''' Moves the real pointer to a point of control and clicks it (xdotool, under the display).
+    ''' </summary>
+    Friend Sub ClickAt(ByVal control As Control, ByVal pt As Point, Optional ByVal button As Integer = 1)
+        Dim screen As Point = control.PointToScreen(pt)
+        Xdotool("mousemove " & screen.X & " " & screen.Y & " sleep 0.2 click " & button)
+    End Sub
+
+    Friend Sub Xdotool(ByVal arguments As String)
+        Dim p As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False})
+        PumpUntil(Function() p.HasExited, 10000)
+        PumpUntil(Function() False, 300)
+    End Sub
+End Module
