@@ -22,21 +22,28 @@ Friend Module Ui
         Dim timer As New Timer With {.Interval = 150}
         AddHandler timer.Tick,
             Sub()
+                ' Only the innermost answerer answers; an answer may open windows of its own.
+                If Answerers.Last() IsNot timer Then Exit Sub
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If handled.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
                     handled.Add(f)
-                    Answered.Add(f.GetType().Name & ": " & f.Text)
+                    Dim message As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                    Answered.Add(f.GetType().Name & ": " & f.Text & If(message Is Nothing, "", ": " & CStr(message.GetValue(f))))
                     If queue.Count > 0 Then queue.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
                     Exit For
                 Next
             End Sub
+        Answerers.Add(timer)
         timer.Start()
         Try
             action()
         Finally
+            Answerers.Remove(timer)
             timer.Dispose()
         End Try
     End Sub
+
+    Private ReadOnly Answerers As New List(Of Timer)
 
     Friend ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
     Friend ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
@@ -93,6 +100,21 @@ Friend Module Ui
     ''' </summary>
     Friend Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
         Return CType(owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), T)
+    End Function
+
+    ''' <summary>
+    ''' The messages shown so far whose caption or text holds part.
+    ''' </summary>
+    Friend Function Shown(ByVal part As String) As Integer
+        Return Answered.Where(Function(a) a.Contains(part)).Count()
+    End Function
+
+    Friend Function Centre(ByVal bead As Bead) As Point
+        Return Point.Round(New PointF(bead.Bounds.X + bead.Bounds.Width / 2, bead.Bounds.Y + bead.Bounds.Height / 2))
+    End Function
+
+    Friend Function BeadAt(ByVal main As MainForm, ByVal column As Integer, ByVal row As Integer) As Bead
+        Return main.TrayGrid.Dimples.Cast(Of Bead)().First(Function(b) b.Column = column AndAlso b.Row = row)
     End Function
 
     Friend Function TrayOf(ByVal main As MainForm) As TrayControl
