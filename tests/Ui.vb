@@ -53,13 +53,17 @@ Friend Module Ui
     ''' dialog with OK (as a test may), runs body on the main window and closes it unsaved.
     ''' </summary>
     Friend Sub RunProgram(ByVal args As String(), ByVal body As Action(Of MainForm), Optional ByVal licence As Action(Of Form) = Nothing)
+        OnOwnThread(Sub() RunHere(args, body, licence))
+    End Sub
+
+    Private Sub RunHere(ByVal args As String(), ByVal body As Action(Of MainForm), ByVal licence As Action(Of Form))
         Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 150}
         AddHandler timer.Tick,
             Sub()
                 ' The window is ready once its Load has drawn the frame, behind the licence dialog.
-                Dim main As MainForm = ApplicationHost.AppInstance.OpenForms.OfType(Of MainForm)().FirstOrDefault()
-                If main Is Nothing OrElse Field(Of Bitmap)(main, "ct") Is Nothing Then Exit Sub
+                Dim main As MainForm = ApplicationHost.AppInstance.OpenForms.OfType(Of MainForm)().FirstOrDefault(Function(f) Not f.IsDisposed AndAlso Field(Of Bitmap)(f, "ct") IsNot Nothing)
+                If main Is Nothing Then Exit Sub
                 timer.Stop()
                 Try
                     body(main)
@@ -76,6 +80,25 @@ Friend Module Ui
                       ApplicationHost.AppInstance.Run(args)
                   End Sub, If(licence, Ok))
         timer.Dispose()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
+    ''' Runs action on a thread of its own, as a program's one UI thread: what a run leaves in its
+    ''' message queue (the quit of Application.Exit) ends with the thread.
+    ''' </summary>
+    Friend Sub OnOwnThread(ByVal action As Action)
+        Dim failure As Exception = Nothing
+        Dim thread As New Threading.Thread(Sub()
+                                               Try
+                                                   action()
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                           End Sub)
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        Assert.True(thread.Join(120000), "the program did not finish")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
