@@ -7,8 +7,7 @@ Public Class FileTests
     End Function
 
     Private Shared Sub Open(ByVal main As MainForm, ByVal file As String)
-        Field(Of OpenFileDialog)(main, "dlgOpenFile").FileName = file
-        main.LoadFile()
+        Answering(Sub() main.OpenFile(), Choose(file))
     End Sub
 
     ''' <summary>
@@ -20,7 +19,8 @@ Public Class FileTests
         BeadAt(main, 3, 2).BeadColor = Color.Red
         BeadAt(main, 40, 10).BeadColor = Color.FromArgb(255, 10, 200, 30)
         TrayOf(main).TrayAngle = 45
-        Assert.True(main.WriteFile(file))
+        Answering(Sub() main.SaveAsFile(), Choose(file))
+        Assert.True(IO.File.Exists(file))
         Return file
     End Function
 
@@ -74,9 +74,10 @@ Public Class FileTests
         End Using
         RunProgram(Sub(main)
                        BeadAt(main, 5, 5).BeadColor = Color.Red
-                       Answering(Sub() Open(main, text), Ok)
+                       Answering(Sub() main.OpenFile(), Choose(text), Ok)
                        Assert.Equal(1, Shown("ウォータービーズデザイナーで読み込める形式のファイルではありません。"))
-                       Answering(Sub() Open(main, noBeads), Ok)
+                       TrayOf(main).IsDirty = False
+                       Answering(Sub() main.OpenFile(), Choose(noBeads), Ok)
                        Assert.Equal(1, Shown("ファイルの読込みに失敗しました。"))
                        ' The tray is made anew with the type read, with no bead of the old design.
                        Assert.Equal("triangle", TrayOf(main).TrayType)

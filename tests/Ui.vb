@@ -29,7 +29,13 @@ Friend Module Ui
                     handled.Add(f)
                     Dim message As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                     Answered.Add(f.GetType().Name & ": " & f.Text & If(message Is Nothing, "", ": " & CStr(message.GetValue(f))))
-                    If queue.Count > 0 Then queue.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
+                    If queue.Count = 0 Then
+                        f.DialogResult = DialogResult.Cancel
+                    Else
+                        ' Answered after this tick, so that the timer can answer what the answer opens.
+                        Dim answer As Action(Of Form) = queue.Dequeue()
+                        f.BeginInvoke(New Action(Sub() answer(f)))
+                    End If
                     Exit For
                 Next
             End Sub
@@ -46,6 +52,21 @@ Friend Module Ui
     Private ReadOnly Answerers As New List(Of Timer)
 
     Friend ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
+
+    ''' <summary>
+    ''' Answers a file dialog as its user does: types the file's name and presses Open or Save.
+    ''' </summary>
+    Friend Function Choose(ByVal file As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim name As ComboBox = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                   name.Text = file
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    Private Function Descendants(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) (New Control() {c}).Concat(Descendants(c)))
+    End Function
     Friend ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
 
     ''' <summary>
