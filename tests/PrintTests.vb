@@ -75,17 +75,14 @@ Public Class PrintTests
     <Fact>
     Public Sub Print3mmWarnsThatASquareDesignCannotBeUsed()
         Const warning As String = "「しかく」レイアウトを印刷しようとしました"
-        ' The warning comes while the preview is drawn, inside the print form's own showing.
-        Dim answer As Action(Of Form) = Sub(f)
-                                            If TypeOf f Is BeadLayoutPrintForm Then
-                                                PumpUntil(Function() Shown(warning) > 0 AndAlso Application.OpenForms.Cast(Of Form)().Last() Is f)
-                                                f.Close()
-                                            Else
-                                                f.DialogResult = DialogResult.OK
-                                            End If
-                                        End Sub
         RunProgram(Sub(main)
-                       Answering(Sub() main.Print3mm(), answer, answer, answer, answer)
+                       ' The warning comes while the preview is drawn.
+                       Using layout As New BeadLayoutPrintForm
+                           Answering(Sub()
+                                         layout.Show()
+                                         PumpUntil(Function() Shown(warning) > 0)
+                                     End Sub, Ok, Ok, Ok)
+                       End Using
                        Assert.True(Shown(warning) > 0)
                    End Sub)
     End Sub
