@@ -131,8 +131,9 @@ Public Class DimpleCanvas
         Dim r As Integer = 0
         For Each ring As Xml.XmlElement In layouts.SelectNodes("/Layouts/Layout[@type='circle']/rows/row")
             Dim count As Integer = CInt(ring.InnerText)
+            Dim start As Single = CSng(ring.GetAttribute("start"))
             For c As Integer = 0 To count - 1
-                Dim angle As Double = 2 * Math.PI * ((c - 1) + CSng(ring.GetAttribute("start"))) / Math.Max(count, 1)
+                Dim angle As Double = 2 * Math.PI * ((c - 1) + start) / Math.Max(count, 1)
                 AddDimple(c, r, CSng(centre + r * _margin * Math.Sin(angle)), CSng(centre - r * _margin * Math.Cos(angle)))
             Next
             r += 1
