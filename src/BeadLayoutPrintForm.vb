@@ -78,7 +78,7 @@ Public Class BeadLayoutPrintForm
         e.Graphics.DrawImage(bmpPrintLogo, 10, 20, 71, 21)
 
         ' ロゴ下のテキスト
-        e.Graphics.DrawString("３mmビーズ用", New Font("ＭＳ Ｐゴシック", 10.5), Brushes.Black, 55, 42)
+        Using captionFont As New Font("ＭＳ Ｐゴシック", 10.5) : e.Graphics.DrawString("３mmビーズ用", captionFont, Brushes.Black, 55, 42) : End Using
 
     End Sub
 
@@ -154,7 +154,7 @@ Public Class BeadLayoutPrintForm
         e.Graphics.DrawLine(pnPointLine, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 1.3F, singlLeftTop + 2.0F, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F + 1.3F, singlLeftTop + 2.0F)
 
         ' 中央のマークの描画（★）
-        e.Graphics.DrawString("★", New Font("ＭＳ ゴシック", 14), Brushes.Orange, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 3.2F, singlLeftTop + 4.0F)
+        Using starFont As New Font("ＭＳ ゴシック", 14) : e.Graphics.DrawString("★", starFont, Brushes.Orange, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 3.2F, singlLeftTop + 4.0F) : End Using
 
     End Sub
 
@@ -208,7 +208,7 @@ Public Class BeadLayoutPrintForm
 
                 ' Each bead is a 3 mm circle. For the top tray in triangle layout, row 0 column 0
                 ' lands at x = 92 + 22.5 + 1 = 115.5 and y = 30 + 20.12.
-                e.Graphics.FillEllipse(New SolidBrush(ptTray.BeadColor), ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                Using fill As New SolidBrush(ptTray.BeadColor) : e.Graphics.FillEllipse(fill, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth) : End Using
                 e.Graphics.DrawEllipse(pnPointCircle, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
 
             End If
@@ -233,7 +233,7 @@ Public Class BeadLayoutPrintForm
 
         ' 円形描画用の設定ファイル読み込み
         Dim xmlCircleLayout As XmlReader
-        xmlCircleLayout = XmlReader.Create(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("PrileVan.xmlLayouts.xml"))
+        xmlCircleLayout = XmlReader.Create(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("PrileVan.xmlLayouts.xml"), New XmlReaderSettings With {.CloseInput = True})
 
         ' There are twelve rows at most. Column 0 holds the bead count and column 1 the start
         ' offset. A thirteenth row element raises IndexOutOfRangeException.
@@ -278,6 +278,7 @@ Public Class BeadLayoutPrintForm
                 ' 行を1つ読み込む
                 lCircleLayoutTotalRowCount += 1
             Loop
+            .Close()
         End With
 
         For Each ptCircle In ptsTray.Canvas.Dimples
@@ -287,7 +288,7 @@ Public Class BeadLayoutPrintForm
                 e.Graphics.Transform = matrix
 
                 ' 点の描画
-                e.Graphics.FillEllipse(New SolidBrush(ptCircle.BeadColor), points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.Row * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                Using fill As New SolidBrush(ptCircle.BeadColor) : e.Graphics.FillEllipse(fill, points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.Row * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth) : End Using
                 e.Graphics.DrawEllipse(pnPointCircle, points.X - pointGridDrawWidth / 2.0F, points.Y - pointGridDrawWidth / 2.0F - ptCircle.Row * pointGridDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
 
                 ' 座標を移動

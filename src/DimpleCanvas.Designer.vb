@@ -5,6 +5,9 @@ Partial Class DimpleCanvas
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        ' The buffer and the pens hold drawing handles; the buffer exists once HandleLoad ran.
+        If disposing AndAlso _buffer IsNot Nothing Then _bufferGraphics.Dispose() : _buffer.Dispose()
+        If disposing Then _highlightPen.Dispose() : _beadPen.Dispose() : _emptyPen.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 

@@ -179,7 +179,7 @@ Public Class DimpleCanvas
                 _bufferGraphics.SmoothingMode = SmoothingMode.None
                 _bufferGraphics.FillEllipse(Brushes.White, item.ClearBounds)
                 _bufferGraphics.SmoothingMode = _smoothing
-                _bufferGraphics.FillEllipse(New SolidBrush(item.BeadColor), item.Bounds)
+                Using fill As New SolidBrush(item.BeadColor) : _bufferGraphics.FillEllipse(fill, item.Bounds) : End Using
                 _bufferGraphics.DrawEllipse(_highlightPen, item.Bounds)
                 Me.Refresh()
                 _tray.IsDirty = True
@@ -221,7 +221,7 @@ Public Class DimpleCanvas
                     _bufferGraphics.SmoothingMode = SmoothingMode.None
                     .FillEllipse(Brushes.White, _hoverBead.ClearBounds)
                     _bufferGraphics.SmoothingMode = _smoothing
-                    .FillEllipse(New SolidBrush(_hoverBead.BeadColor), _hoverBead.Bounds)
+                    Using fill As New SolidBrush(_hoverBead.BeadColor) : .FillEllipse(fill, _hoverBead.Bounds) : End Using
                     .DrawEllipse(_highlightPen, _hoverBead.Bounds)
                 End With
                 Me.Refresh()
@@ -267,6 +267,8 @@ Public Class DimpleCanvas
         Dim outlinePen As Pen
         With _bufferGraphics
             Try
+                ' Each erase runs with smoothing off, as in HandleMouseDown, so that no fringe is left.
+                .SmoothingMode = SmoothingMode.None
                 .FillEllipse(Brushes.White, _hoverBead.ClearBounds)
                 .SmoothingMode = _smoothing
                 If _hoverBead.BeadColor = Color.Transparent Then
@@ -274,15 +276,16 @@ Public Class DimpleCanvas
                 Else
                     outlinePen = _beadPen
                 End If
-                .FillEllipse(New SolidBrush(_hoverBead.BeadColor), _hoverBead.Bounds)
+                Using fill As New SolidBrush(_hoverBead.BeadColor) : .FillEllipse(fill, _hoverBead.Bounds) : End Using
                 .DrawEllipse(outlinePen, _hoverBead.Bounds)
             Catch ex As Exception
             End Try
             For Each item As Bead In _dimples
                 If item.HitPath.IsVisible(e.X, e.Y) Then
+                    .SmoothingMode = SmoothingMode.None
                     .FillEllipse(Brushes.White, item.ClearBounds)
                     .SmoothingMode = _smoothing
-                    .FillEllipse(New SolidBrush(item.BeadColor), item.Bounds)
+                    Using fill As New SolidBrush(item.BeadColor) : .FillEllipse(fill, item.Bounds) : End Using
                     .DrawEllipse(_highlightPen, item.Bounds)
                     ' If no dimple is hit, the previous one stays as _hoverBead, drawn without
                     ' the highlight.
@@ -306,7 +309,7 @@ Public Class DimpleCanvas
                 Else
                     outlinePen = _beadPen
                 End If
-                .FillEllipse(New SolidBrush(_hoverBead.BeadColor), _hoverBead.Bounds)
+                Using fill As New SolidBrush(_hoverBead.BeadColor) : .FillEllipse(fill, _hoverBead.Bounds) : End Using
                 .DrawEllipse(outlinePen, _hoverBead.Bounds)
             Catch ex As Exception
             End Try
@@ -340,7 +343,7 @@ Public Class DimpleCanvas
                     Else
                         outlinePen = _beadPen
                     End If
-                    .FillEllipse(New SolidBrush(item.BeadColor), item.Bounds)
+                    Using fill As New SolidBrush(item.BeadColor) : .FillEllipse(fill, item.Bounds) : End Using
                     .DrawEllipse(outlinePen, item.Bounds)
                 Next
             End With

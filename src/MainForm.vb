@@ -100,8 +100,9 @@ Partial Public Class MainForm
         Dim trayType As String = "square" '旧形式ファイルが読み込まれた際の初期値として使う
         Dim beadAngle As Single = 0.0 '角度の更新用
         Dim beadMap As Bitmap = Nothing
+        Dim fs As IO.Stream = Nothing
         Try
-            Dim fs As IO.Stream = dlgOpenFile.OpenFile 'ファイルオープン
+            fs = dlgOpenFile.OpenFile 'ファイルオープン
             Dim rr As New ResourceReader(fs) 'ファイルをリソース形式として読み込む
             ' A BadImageFormatException thrown inside this block is caught by the Catch below, not
             ' the format handler further down. It shows the read-failure message and resets the
@@ -168,6 +169,7 @@ Partial Public Class MainForm
             End Try
         Catch ex As Exception When (TypeOf ex Is BadImageFormatException OrElse TypeOf ex Is ArgumentException)
             MessageBox.Show("ウォータービーズデザイナーで読み込める形式のファイルではありません。", "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Try : fs.Close() : Catch : End Try
         Catch ex As IO.IOException
             MessageBox.Show(ex.Message, "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
@@ -274,19 +276,24 @@ Partial Public Class MainForm
                 map.SetPixel(p.Column, p.Row, p.BeadColor)
             Next
 
-            Dim fs As New IO.FileStream(path, FileMode.OpenOrCreate, FileAccess.Write)
+            Dim fs As New IO.FileStream(path, FileMode.Create, FileAccess.Write)
             Dim rw As New ResourceWriter(fs)
             Try
                 rw.AddResource("TrayType", Me.trayCurrent.TrayType)
                 rw.AddResource("beads", map)
                 rw.AddResource("angle", Me.trayCurrent.TrayAngle)
+                ' The resources reach the file only here; a failure (disk full) goes to the Catch.
+                rw.Generate()
                 currentFileName = path '確実に成功した時になって初めて変数を書き換える。
                 Me.trayCurrent.IsDirty = False
                 rtn = True
             Catch ex As Exception
                 MessageBox.Show("ファイルの保存に失敗しました。", "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally
-                rw.Close()
+                ' After a failed Generate, Close tries it again and fails before it closes the file,
+                ' which is then closed on its own, dropping what could not be written.
+                Try : rw.Close() : Catch : End Try
+                Try : fs.Close() : Catch : End Try
             End Try
         Catch ex As IO.IOException
             MessageBox.Show("このファイルは他のアプリケーションによって使用中か、ファイルへのアクセス権限が制限されているため保存できませんでした。", "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)

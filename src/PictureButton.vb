@@ -29,6 +29,7 @@ public class PictureButton
             ' Only the left button swaps in the pressed image.
             me.BackgroundImage = ppImagePress
         end if
+        MyBase.OnMouseDown(e)
     end sub
 
     ''' <summary>
@@ -42,6 +43,7 @@ public class PictureButton
         else
             me.BackgroundImage = ppImageHover
         end if
+        MyBase.OnMouseEnter(e)
     end sub
 
     ''' <summary>
@@ -49,6 +51,7 @@ public class PictureButton
     ''' </summary>
     protected overrides sub OnMouseLeave(byval e as EventArgs)
         me.BackgroundImage = ppImage
+        MyBase.OnMouseLeave(e)
     end sub
 
     ''' <summary>
@@ -56,9 +59,9 @@ public class PictureButton
     ''' </summary>
     protected overrides sub OnMouseUp(byval e as MouseEventArgs)
         if e.Button = Windows.Forms.MouseButtons.Left then
-            ' Only a release whose client coordinates are within the width and height restores the
-            ' hover or default image; otherwise the pressed image stays until the mouse leaves.
-            if e.Location.X <= me.Size.Width And e.Location.Y <= me.Size.Height then
+            ' Only a release whose client coordinates lie from 0 to the width and height restores
+            ' the hover or default image; otherwise the pressed image stays until the mouse leaves.
+            if e.Location.X >= 0 And e.Location.Y >= 0 And e.Location.X <= me.Size.Width And e.Location.Y <= me.Size.Height then
                 if ppImageHover is nothing then
                     me.BackgroundImage = ppImage
                 else
@@ -66,6 +69,7 @@ public class PictureButton
                 end if
             end if
         end if
+        MyBase.OnMouseUp(e)
     end sub
 
     ''' <summary>
@@ -118,5 +122,6 @@ public class PictureButton
     protected overrides sub OnLoad(byval e as EventArgs)
         ' The default image is the starting state before any mouse event.
         me.BackgroundImage = ppImage
+        MyBase.OnLoad(e)
     end sub
 end class

@@ -83,7 +83,7 @@ Partial Public Class PrintLayoutForm
         ' The logo spans 40.5 to 169.5 mm across and ends at 25.5 mm, above the caption at 30 mm.
         e.Graphics.DrawImage(Me.imgLogo, 40.5F, 10.0F, 129.0F, 15.5F)
 
-        e.Graphics.DrawString("５mmビーズ用", New Font("ＭＳ Ｐゴシック", 10.5F), Brushes.Black, 135, 30)
+        Using captionFont As New Font("ＭＳ Ｐゴシック", 10.5F) : e.Graphics.DrawString("５mmビーズ用", captionFont, Brushes.Black, 135, 30) : End Using
 
     End Sub
 
@@ -224,10 +224,12 @@ Partial Public Class PrintLayoutForm
                 End If
 
                 ' The bead diameter here is a literal 5, so only the spacing follows dblBdSize.
-                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.BeadColor), _
-                                       oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
-                                       oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
-                                       5, 5)
+                Using fill As New System.Drawing.SolidBrush(el.BeadColor)
+                    e.Graphics.FillEllipse(fill, _
+                                           oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
+                                           oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
+                                           5, 5)
+                End Using
 
                 e.Graphics.DrawEllipse(Me.brsElParts, _
                                        oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
@@ -241,7 +243,7 @@ Partial Public Class PrintLayoutForm
 
     Private Sub PrintHalfCircle(ByVal e As PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
 
-        Dim r As XmlReader = XmlReader.Create(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("PrileVan.xmlLayouts.xml"))
+        Dim r As XmlReader = XmlReader.Create(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("PrileVan.xmlLayouts.xml"), New XmlReaderSettings With {.CloseInput = True})
 
         ' Holds rows 0 to 11, so the circle layout may list at most 12 rows: column 0 is the bead
         ' count and column 1 the "start" offset in bead steps.
@@ -283,6 +285,7 @@ Partial Public Class PrintLayoutForm
 
             Loop
 
+            .Close()
         End With
 
         For Each el In oParent.Canvas.Dimples
@@ -295,7 +298,7 @@ Partial Public Class PrintLayoutForm
                 e.Graphics.Transform = matWorld
                 ' Row 0 sits on the tray centre and each later row is one bead pitch (5 mm)
                 ' further out before rotation.
-                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(el.BeadColor), startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
+                Using fill As New System.Drawing.SolidBrush(el.BeadColor) : e.Graphics.FillEllipse(fill, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize) : End Using
                 e.Graphics.DrawEllipse(Me.brsElParts, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
                 ' Undoes this bead's rotation, so each bead is turned from the unrotated matrix
                 ' rather than piling onto the previous bead's angle.

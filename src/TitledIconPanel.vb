@@ -35,16 +35,21 @@ public class TitledIconPanel
     ''' 大小改变时
     ''' </summary>
     protected Overrides Sub OnResize(ByVal e as EventArgs)
-        ' The old canvas is disposed before it is replaced; the new one holds only the icon, and
-        ' the title reappears on the next Text change.
+        ' The old canvas and its graphics are disposed before they are replaced; the new canvas is
+        ' at least 1 x 1 (Bitmap throws for a zero width or height) and gets the icon and the title.
+        Me.canvasGraphics.Dispose
         Me.canvas.Dispose
-        Me.canvas = new Bitmap(me.Size.Width , me.Size.Height)
+        Me.canvas = new Bitmap(Math.Max(1, me.Size.Width), Math.Max(1, me.Size.Height))
         Me.canvasGraphics = Graphics.FromImage(Me.canvas)
         If iconBitmap IsNot Nothing Then
             ' Icon 12 px from the left, vertically centred: panel height 40 and icon 16 gives y =
             ' 12.
             Me.canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
         End If
+        Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+            Me.canvasGraphics.DrawString(me.Text, me.Font, textBrush, New RectangleF(35, 0, Me.Width - 35, Me.Height), sf)
+        End Using
+        MyBase.OnResize(e)
     end sub
 
     ''' <summary>
@@ -57,8 +62,14 @@ public class TitledIconPanel
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
-        ' Drawn onto the canvas only; it reaches the screen on the next paint.
+        ' The canvas is drawn anew, icon and title, so the old title does not stay under the new.
+        canvasGraphics.Clear(Color.Transparent)
+        If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage(iconBitmap, New PointF(12, (me.Height - iconBitmap.Height) / 2))
         canvasGraphics.DrawString(me.Text, me.Font, textBrush, rect, sf)
+        sf.Dispose
+        g.Dispose
+        Me.Invalidate
+        MyBase.OnTextChanged(e)
     end sub
 
     ''' <summary>
@@ -66,6 +77,7 @@ public class TitledIconPanel
     ''' </summary>
     protected overrides sub OnPaint(byval e as PaintEventArgs)
         e.Graphics.DrawImage(canvas, 0, 0, canvas.Width, canvas.Height)
+        MyBase.OnPaint(e)
     end sub
 
     ''' <summary>
@@ -76,6 +88,7 @@ public class TitledIconPanel
             ' These keys must exist in this control's resource file.
             me.BackgroundImage = CType(resources.GetObject("PressImage"), Image)
         end if
+        MyBase.OnMouseDown(e)
     end sub
 
     ''' <summary>
@@ -83,6 +96,7 @@ public class TitledIconPanel
     ''' </summary>
     protected overrides sub OnMouseEnter(byval e as EventArgs)
         me.BackgroundImage = CType(resources.GetObject ("UpImage"), Image)
+        MyBase.OnMouseEnter(e)
     end sub
 
     ''' <summary>
@@ -90,12 +104,14 @@ public class TitledIconPanel
     ''' </summary>
     protected overrides sub OnMouseLeave(byval e as EventArgs)
         me.BackgroundImage = CType(resources.GetObject("Image"), Image)
+        MyBase.OnMouseLeave(e)
     end sub
 
     protected overrides sub OnMouseUp(byval e as MouseEventArgs)
         if e.Button = Windows.Forms.MouseButtons.Left then
             me.BackgroundImage = CType(resources.GetObject ("Image"), Image)
         end if
+        MyBase.OnMouseUp(e)
     end sub
 
     ''' <summary>
@@ -108,8 +124,13 @@ public class TitledIconPanel
        End Get
        Set (ByVal value As Bitmap)
             iconBitmap = value
-            ' Drawn at once; assigning Nothing throws here because Height is read.
-            canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
+            ' The canvas is drawn anew at once, with the title and without the old icon.
+            canvasGraphics.Clear(Color.Transparent)
+            If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
+            Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                canvasGraphics.DrawString(me.Text, me.Font, textBrush, New RectangleF(35, 0, Me.Width - 35, Me.Height), sf)
+            End Using
+            Me.Invalidate
        End Set
     End Property
 

@@ -113,15 +113,17 @@ public class TrayEar
                 next
                 ' Ear 30 wide and 40 high, 2 px in from the right edge and vertically centred on
                 ' the axis.
-                .FillEllipse(Brushes.White, _
-                    New Rectangle(Me.Width / 2 - 32, -20, 30, 40))
-                .DrawEllipse(New Pen(Color.Black, 2), _
-                    New Rectangle(Me.Width / 2 - 32, -20, 30, 40))
-                ' Matching ear 4 px in from the left edge.
-                .FillEllipse(Brushes.White, _
-                    New Rectangle(-(Me.Width / 2) + 4, -20, 30, 40))
-                .DrawEllipse(New Pen(Color.Black, 2), _
-                    New Rectangle(-(Me.Width / 2) + 4, -20, 30, 40))
+                Using earPen As New Pen(Color.Black, 2)
+                    .FillEllipse(Brushes.White, _
+                        New Rectangle(Me.Width / 2 - 32, -20, 30, 40))
+                    .DrawEllipse(earPen, _
+                        New Rectangle(Me.Width / 2 - 32, -20, 30, 40))
+                    ' Matching ear 4 px in from the left edge.
+                    .FillEllipse(Brushes.White, _
+                        New Rectangle(-(Me.Width / 2) + 4, -20, 30, 40))
+                    .DrawEllipse(earPen, _
+                        New Rectangle(-(Me.Width / 2) + 4, -20, 30, 40))
+                End Using
             end with
             SetRimRegion
             me.Refresh

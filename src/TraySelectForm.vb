@@ -82,6 +82,7 @@ Partial Public Class TraySelectForm
         ' (475,198).
         Me.grBackGround.DrawEllipse(borderPen2, 2, 2, Me.Size.Width - 5, Me.Size.Height - 4)
         Me.grBackGround.DrawEllipse(borderPen3, 6, 6, Me.Size.Width - 13, Me.Size.Height - 12)
+        borderPen2.Dispose() : borderPen3.Dispose() : Me.grBackGround.Dispose()
 
         ' Clips the window to a full-size ellipse, so drawing and clicks outside it are dropped.
         path.AddEllipse(0, 0, Me.Size.Width, Me.Size.Height)

@@ -94,7 +94,7 @@ Public Class TraySettingsPanel
         Dim curAngle As Single = 0
 
         If Me.OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            Dim strm As Stream
+            Dim strm As Stream = Nothing
             Dim rsxr As System.Resources.ResourceReader
 
             Try
@@ -180,7 +180,13 @@ Public Class TraySettingsPanel
                     Catch
                     End Try
                 End Try
-            Catch ern As ArgumentException
+            Catch ern As Exception When (TypeOf ern Is BadImageFormatException OrElse TypeOf ern Is ArgumentException)
+                ' The reader refused the file (a short one gives BadImageFormatException); the
+                ' opened file is closed here.
+                Try
+                    strm.Close()
+                Catch
+                End Try
                 MessageBox.Show("ウォータービーズデザイナーで読み込める形式のファイルではありません。", "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Catch exio As IOException

@@ -51,13 +51,19 @@ Public Class FileTests
     End Sub
 
     <Fact>
-    Public Sub SaveOnAnUntitledTrayAsksForANameAndCancelLeavesItUnsaved()
+    Public Sub SaveOnAnUntitledTrayAsksForANameAndCancelOrAFailedWriteLeavesItUnsaved()
         RunProgram(Sub(main)
                        TrayOf(main).IsDirty = True
                        Dim saved As Boolean = True
                        Dim asked As Integer = Answered.Count
                        Answering(Sub() saved = main.SaveFile(), Cancel)
                        Assert.Equal(asked + 1, Answered.Count)
+                       Assert.False(saved)
+                       Assert.True(TrayOf(main).IsDirty)
+                       ' The data reaches a full device only as the file is written out: one message.
+                       Answering(Sub() saved = main.WriteFile("/dev/full"), Ok)
+                       Assert.Equal(asked + 2, Answered.Count)
+                       Assert.Equal(1, Shown("ファイルの保存に失敗しました。"))
                        Assert.False(saved)
                        Assert.True(TrayOf(main).IsDirty)
                    End Sub)

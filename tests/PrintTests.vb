@@ -35,6 +35,8 @@ Public Class PrintTests
                        TrayOf(main).InitWithTrayType("triangle")
                        BeadAt(main, 2, 3).BeadColor = Color.Green
                        Assert.True(main.WriteFile(file))
+                       Dim empty As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".wbd")
+                       IO.File.WriteAllBytes(empty, New Byte() {})
                        Dim modes As New List(Of String)
                        Dim bottom As TraySettingsPanel = Nothing
                        Answering(Sub() main.Print5mm(),
@@ -46,9 +48,12 @@ Public Class PrintTests
                                      modes.Add(bottom.SelectedMode)
                                      Answering(Sub() bottom.HandleOpenClick(Nothing, EventArgs.Empty), Cancel)
                                      modes.Add(bottom.SelectedMode)
+                                     ' An empty file is refused with its message; the tray keeps its beads.
+                                     Answering(Sub() bottom.HandleOpenClick(Nothing, EventArgs.Empty), Choose(empty), Ok)
                                      f.Close()
                                  End Sub)
                        Assert.Equal(New String() {"none", "file", "file"}, modes)
+                       Assert.Equal(1, Shown("ウォータービーズデザイナーで読み込める形式のファイルではありません。"))
                        Assert.Equal("triangle", bottom.Canvas.ShapeKey)
                        Dim painted As Bead = bottom.Canvas.Dimples.Cast(Of Bead)().Single()
                        Assert.Equal(Color.Green.ToArgb(), painted.BeadColor.ToArgb())
