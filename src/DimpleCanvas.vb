@@ -1,5 +1,4 @@
 Imports System.Drawing.Drawing2D
-Imports App.Machine
 
 ''' <summary>
 ''' Everything is drawn into the off-screen _buffer; OnPaint only copies it, so any visual
@@ -207,7 +206,7 @@ Public Class DimpleCanvas
                 Case MouseButtons.Right
                     paintColor = Color.Transparent
                 Case MouseButtons.Left
-                    paintColor = ApplicationHost.MainForm.PenColor
+                    paintColor = My.Forms.MainForm.PenColor
                 Case Else
                     Exit Sub
             End Select

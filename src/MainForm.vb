@@ -391,8 +391,8 @@ Partial Public Class MainForm
         vs = Nothing
 
         '注意)二回目以降の起動では動作しない
-        If App.Machine.ApplicationHost.AppInstance.CommandLineArgs.Count > 0 Then
-            dlgOpenFile.FileName = App.Machine.ApplicationHost.AppInstance.CommandLineArgs(0)
+        If My.Application.CommandLineArgs.Count > 0 Then
+            dlgOpenFile.FileName = My.Application.CommandLineArgs(0)
             LoadFile()
         End If
     End Sub

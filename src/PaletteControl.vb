@@ -1,5 +1,3 @@
-Imports App.Machine
-
 ''' <summary>
 ''' The bead colours as swatches; a left click on one makes it the main form's PenColor, and
 ''' the chosen swatch is outlined.
@@ -41,7 +39,7 @@ Public Class PaletteControl
         For i As Integer = 0 To _colors.Length - 1
             If SwatchBounds(i).Contains(e.Location) Then
                 _selected = i
-                ApplicationHost.MainForm.PenColor = _colors(i)
+                My.Forms.MainForm.PenColor = _colors(i)
                 Me.Invalidate()
                 Exit For
             End If

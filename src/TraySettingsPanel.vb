@@ -1,5 +1,4 @@
 Imports System.IO
-Imports App.Machine
 
 ''' <summary>
 ''' Chooses the print source and refills _canvas.Dimples from it.
@@ -48,12 +47,12 @@ Public Class TraySettingsPanel
         ' CheckedChanged also fires on uncheck, which is ignored here.
         If Not radioDesign.Checked Then Exit Sub
         Me._canvas.Dimples.Clear()
-        Me._canvas.ShapeKey = ApplicationHost.MainForm.TrayGrid.ShapeKey
+        Me._canvas.ShapeKey = My.Forms.MainForm.TrayGrid.ShapeKey
         Dim i As Integer = 0
-        While (i <= ApplicationHost.MainForm.TrayGrid.Dimples.Count - 1)
+        While (i <= My.Forms.MainForm.TrayGrid.Dimples.Count - 1)
             ' Adds the same entries the design canvas holds, after a Clear, so the result
             ' always matches its current count.
-            Me._canvas.Dimples.Add(ApplicationHost.MainForm.TrayGrid.Dimples(i))
+            Me._canvas.Dimples.Add(My.Forms.MainForm.TrayGrid.Dimples(i))
             i = (i + 1)
         End While
 

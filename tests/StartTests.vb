@@ -5,7 +5,7 @@ Public Class StartTests
         RunProgram(New String() {}, Sub(main) reached = True, Cancel)
         Assert.False(reached)
         Assert.Contains("LicenseForm: ライセンス登録", Answered)
-        Assert.DoesNotContain(ApplicationHost.AppInstance.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is MainForm AndAlso f.Visible)
+        Assert.DoesNotContain(Global.BeadDesigner.My.Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is MainForm AndAlso f.Visible)
     End Sub
 
     <Fact>
