@@ -249,7 +249,7 @@ Public Class DimpleCanvas
         _tray = CType(Me.Parent, TrayControl)
         ' The control is twice the parent and the buffer twice the control: a 354x354 tray
         ' gives a 708x708 control and a 1416x1416 buffer.
-        Me.Size = CType(New Point(Me.Parent.Size.Width * 2, Me.Parent.Size.Height * 2), Size)
+        Me.Size = New Size(Me.Parent.Size.Width * 2, Me.Parent.Size.Height * 2)
         _buffer = New Bitmap(Me.Size.Width * 2, Me.Size.Height * 2)
         _bufferGraphics = Graphics.FromImage(_buffer)
         _bufferGraphics.SmoothingMode = _smoothing

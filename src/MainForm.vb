@@ -355,8 +355,8 @@ Partial Public Class MainForm
         End With
         Me.Region = New Region(maskpath)
 
-        ' The outer 3 px border runs 1 px inside the edge. The inner 2 px border (from 744) runs 5
-        ' px further in, and the arcs of 40 and 30 match these two insets.
+        ' The outer 3 px border runs 1 px inside the edge. The inner 2 px border runs 5 px further
+        ' in, and the arcs of 40 and 30 match these two insets.
         g.DrawLine(drawpen2, SHADOW_SIZE - 1, 1, w - (SHADOW_SIZE - 1), 1)
         g.DrawLine(drawpen2, 1, SHADOW_SIZE - 1, 1, h - (SHADOW_SIZE - 1))
         g.DrawLine(drawpen2, SHADOW_SIZE - 1, h - 2, w - (SHADOW_SIZE - 1), h - 2)
@@ -388,7 +388,6 @@ Partial Public Class MainForm
 
         Dim vs As Version = Reflection.Assembly.GetExecutingAssembly.GetName.Version
         Me.lblVersion.Text = "Ver." & vs.Major & "." & vs.Minor
-        vs = Nothing
 
         '注意)二回目以降の起動では動作しない
         If My.Application.CommandLineArgs.Count > 0 Then
@@ -473,11 +472,7 @@ Partial Public Class MainForm
                 Case Windows.Forms.DialogResult.Yes
                     ' A failed or cancelled save returns False, so the caller abandons new, open
                     ' or close.
-                    If SaveFile() Then
-                        rtn = True
-                    Else
-                        rtn = False
-                    End If
+                    rtn = SaveFile()
                 Case Windows.Forms.DialogResult.No
                     rtn = True
                 Case Windows.Forms.DialogResult.Cancel

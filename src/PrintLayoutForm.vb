@@ -174,19 +174,19 @@ Partial Public Class PrintLayoutForm
         Select Case oParent.Canvas.ShapeKey
             Case "triangle"
                 ' sin 30° × 5 = 2.5 mm, half a bead, so even rows are offset from odd rows.
-                dblMarginLeft = Math.Sin(0.5235987755982988) * Me.dblBdSize
+                dblMarginLeft = Math.Sin(Math.PI / 6) * Me.dblBdSize
                 dblMarginRight = 0
 
                 ' sin 60° ≈ 0.866 packs rows into a hex grid, giving a row pitch of about 4.33 mm.
-                dblRowSpacePoints = Math.Sin(1.0471975511965976)
+                dblRowSpacePoints = Math.Sin(Math.PI / 3)
                 ' Centres 23 rows vertically: (106 − 23 × 5 × 0.866) / 2 ≈ 3.2 mm.
                 Me.dblNamesPosY = (106 - 23 * Me.dblBdSize * dblRowSpacePoints) / 2
 
             Case "triangle-plate"
-                dblMarginLeft = Math.Sin(0.5235987755982988) * Me.dblBdSize - Me.dblBdSize / 2
+                dblMarginLeft = Math.Sin(Math.PI / 6) * Me.dblBdSize - Me.dblBdSize / 2
                 dblMarginRight = -Me.dblBdSize / 2
 
-                dblRowSpacePoints = Math.Sin(1.0471975511965976)
+                dblRowSpacePoints = Math.Sin(Math.PI / 3)
                 ' With 28 rows this is (106 − 121.2) / 2 − 2.5 ≈ −10.1 mm, so the first row starts
                 ' above PreviewBounds.Top.
                 Me.dblNamesPosY = (106 - 28 * Me.dblBdSize * dblRowSpacePoints) / 2 - Me.dblBdSize / 2
@@ -223,18 +223,17 @@ Partial Public Class PrintLayoutForm
                     n = dblMarginRight
                 End If
 
-                ' The bead diameter here is a literal 5, so only the spacing follows dblBdSize.
                 Using fill As New System.Drawing.SolidBrush(el.BeadColor)
                     e.Graphics.FillEllipse(fill, _
                                            oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
                                            oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
-                                           5, 5)
+                                           Me.dblBdSize, Me.dblBdSize)
                 End Using
 
                 e.Graphics.DrawEllipse(Me.brsElParts, _
                                        oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
                                        oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
-                                       5, 5)
+                                       Me.dblBdSize, Me.dblBdSize)
 
             End If
         Next

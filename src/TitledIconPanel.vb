@@ -56,7 +56,6 @@ public class TitledIconPanel
     ''' 文本改变时
     ''' </summary>
     protected overrides sub OnTextChanged(byval e as EventArgs)
-        Dim g as Graphics = CreateGraphics
         ' Text is centred in the area right of x = 35, which leaves room for the icon.
         Dim rect As new RectangleF(35, 0, Me.Width - 35, Me.Height)
         Dim sf As New StringFormat
@@ -67,7 +66,6 @@ public class TitledIconPanel
         If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage(iconBitmap, New PointF(12, (me.Height - iconBitmap.Height) / 2))
         canvasGraphics.DrawString(me.Text, me.Font, textBrush, rect, sf)
         sf.Dispose
-        g.Dispose
         Me.Invalidate
         MyBase.OnTextChanged(e)
     end sub

@@ -147,9 +147,7 @@ public class TrayEar
     end sub
 
     public sub HandleDragEnter(byval sender as object, byval e as system.Windows.Forms.DragEventArgs)
-        dim iData as IDataObject = e.Data
-        dim iPoint as new Point(0, 0)
-        if iData.GetDataPresent(GetType(Double)) then
+        if e.Data.GetDataPresent(GetType(Double)) then
             e.Effect = DragDropEffects.Move
         end if
     end sub
