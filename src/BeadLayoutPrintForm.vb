@@ -13,7 +13,7 @@ Public Class BeadLayoutPrintForm
     Private pnPointCircle As New Pen(Color.Black, 0.12)
 
     ' 表示に使うフィールド
-    Private pointDrawWidth As Single = 1 ' ポイント描画に使う幅と高さ
+    Private pointFirstRowPosY As Single = 1 ' 最初の行を描画する上端からの位置
     Private pointGridDrawWidth As Single = 3 ' ポイントグリッドに描画する幅
     Private fntPrint As Font
     Private sbPrint As SolidBrush
@@ -88,11 +88,11 @@ Public Class BeadLayoutPrintForm
         If Not ptsTray.HasPattern Then Exit Sub
 
         'プレートの描画
-        Dim cStrayName As String = ptsTray.Canvas.ShapeKey
-        If cStrayName = "triangle" Then
+        Dim cTrayName As String = ptsTray.Canvas.ShapeKey
+        If cTrayName = "triangle" Then
             PrintPlate(e, ptsTray)
             PrintPoints(e, ptsTray)
-        ElseIf cStrayName = "triangle-plate" Then
+        ElseIf cTrayName = "triangle-plate" Then
             PrintPlate(e, ptsTray)
             PrintPoints(e, ptsTray)
         Else
@@ -121,40 +121,40 @@ Public Class BeadLayoutPrintForm
 
     ' プレートの描画
     Private Sub PrintPlate(ByVal e As PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
-        Dim singlRightBottom, singlUpperLeft, singlUpperLeftCenter, singlLeftTop As Single
+        Dim singlBottom, singlLeft, singlRight, singlTop As Single
 
         ' 位置に関する数値の格納
         Dim rectD As RectangleF = ptsTray.PreviewBounds
         ' The plate outline is the tray bounds inset horizontally by 12.5 mm, raised 4.2 mm at the
         ' top and trimmed 2.5 mm at the bottom. For the top tray this gives x 104.5 to 186.5 and y
         ' 25.8 to 134.5.
-        singlUpperLeft = rectD.X - 1.5F + 14.0F
-        singlUpperLeftCenter = rectD.X + rectD.Width + 1.5F - 14.0F
+        singlLeft = rectD.X - 1.5F + 14.0F
+        singlRight = rectD.X + rectD.Width + 1.5F - 14.0F
         ' The 0.7 literal is a Double, so the sum is a Double and is narrowed back with CSng.
-        singlLeftTop = CSng(rectD.Y - 5.8F + 2.3F - 0.7)
-        singlRightBottom = CSng(rectD.Y + rectD.Height + 0.5F - 2.3F - 0.7)
+        singlTop = CSng(rectD.Y - 5.8F + 2.3F - 0.7)
+        singlBottom = CSng(rectD.Y + rectD.Height + 0.5F - 2.3F - 0.7)
 
         ' プレートの描画
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft, singlLeftTop, singlUpperLeftCenter, singlLeftTop)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft, singlLeftTop, singlUpperLeft, singlRightBottom)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft, singlRightBottom, singlUpperLeftCenter, singlRightBottom)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeftCenter, singlLeftTop, singlUpperLeftCenter, singlRightBottom)
+        e.Graphics.DrawLine(pnPointLine, singlLeft, singlTop, singlRight, singlTop)
+        e.Graphics.DrawLine(pnPointLine, singlLeft, singlTop, singlLeft, singlBottom)
+        e.Graphics.DrawLine(pnPointLine, singlLeft, singlBottom, singlRight, singlBottom)
+        e.Graphics.DrawLine(pnPointLine, singlRight, singlTop, singlRight, singlBottom)
 
         ' 左上の四角模様の描画
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft, singlLeftTop + 2.0F, singlUpperLeft + 2.6F, singlLeftTop + 2.0F)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft + 2.6F, singlLeftTop, singlUpperLeft + 2.6F, singlLeftTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlLeft, singlTop + 2.0F, singlLeft + 2.6F, singlTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlLeft + 2.6F, singlTop, singlLeft + 2.6F, singlTop + 2.0F)
 
         '右上の四角模様の描画
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeftCenter, singlLeftTop + 2.0F, singlUpperLeftCenter - 2.6F, singlLeftTop + 2.0F)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeftCenter - 2.6F, singlLeftTop, singlUpperLeftCenter - 2.6F, singlLeftTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlRight, singlTop + 2.0F, singlRight - 2.6F, singlTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlRight - 2.6F, singlTop, singlRight - 2.6F, singlTop + 2.0F)
 
         ' 下の四角模様の描画
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 1.3F, singlLeftTop, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 1.3F, singlLeftTop + 2.0F)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F + 1.3F, singlLeftTop, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F + 1.3F, singlLeftTop + 2.0F)
-        e.Graphics.DrawLine(pnPointLine, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 1.3F, singlLeftTop + 2.0F, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F + 1.3F, singlLeftTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlLeft + (singlRight - singlLeft) / 2.0F - 1.3F, singlTop, singlLeft + (singlRight - singlLeft) / 2.0F - 1.3F, singlTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlLeft + (singlRight - singlLeft) / 2.0F + 1.3F, singlTop, singlLeft + (singlRight - singlLeft) / 2.0F + 1.3F, singlTop + 2.0F)
+        e.Graphics.DrawLine(pnPointLine, singlLeft + (singlRight - singlLeft) / 2.0F - 1.3F, singlTop + 2.0F, singlLeft + (singlRight - singlLeft) / 2.0F + 1.3F, singlTop + 2.0F)
 
         ' 中央のマークの描画（★）
-        Using starFont As New Font("ＭＳ ゴシック", 14) : e.Graphics.DrawString("★", starFont, Brushes.Orange, singlUpperLeft + (singlUpperLeftCenter - singlUpperLeft) / 2.0F - 3.2F, singlLeftTop + 4.0F) : End Using
+        Using starFont As New Font("ＭＳ ゴシック", 14) : e.Graphics.DrawString("★", starFont, Brushes.Orange, singlLeft + (singlRight - singlLeft) / 2.0F - 3.2F, singlTop + 4.0F) : End Using
 
     End Sub
 
@@ -180,18 +180,18 @@ Public Class BeadLayoutPrintForm
                 ' This centres 23 row pitches within 106 mm, less one grid: (106 − 59.76) / 2 − 3
                 ' ≈ 20.12 mm. For triangle-plate, 28 pitches less 1.5 grids give ≈ 12.13 mm. The
                 ' field is overwritten on every call.
-                pointDrawWidth = (106.0F - 23.0F * pointGridDrawWidth * singlDrawY) / 2.0F - pointGridDrawWidth
+                pointFirstRowPosY = (106.0F - 23.0F * pointGridDrawWidth * singlDrawY) / 2.0F - pointGridDrawWidth
             Case "triangle-plate"
                 singlDrawPointX = CSng(Math.Sin(30 / 180 * Math.PI) * pointGridDrawWidth + singlStartRowPoint + pointGridDrawWidth * 2.0F)
 
                 singlStartRowPoint = singlStartRowPoint + pointGridDrawWidth * 2.0F
                 singlDrawY = CSng(Math.Sin(60 / 180 * Math.PI))
 
-                pointDrawWidth = (106.0F - 28.0F * pointGridDrawWidth * singlDrawY) / 2.0F - pointGridDrawWidth * 1.5F
+                pointFirstRowPosY = (106.0F - 28.0F * pointGridDrawWidth * singlDrawY) / 2.0F - pointGridDrawWidth * 1.5F
             Case Else
                 singlDrawPointX = singlStartRowPoint
                 singlDrawY = 1
-                pointDrawWidth = 1
+                pointFirstRowPosY = 1
         End Select
 
         ' ビーズ模様の描画
@@ -208,8 +208,8 @@ Public Class BeadLayoutPrintForm
 
                 ' Each bead is a 3 mm circle. For the top tray in triangle layout, row 0 column 0
                 ' lands at x = 92 + 22.5 + 1 = 115.5 and y = 30 + 20.12.
-                Using fill As New SolidBrush(ptTray.BeadColor) : e.Graphics.FillEllipse(fill, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth) : End Using
-                e.Graphics.DrawEllipse(pnPointCircle, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointDrawWidth, pointGridDrawWidth, pointGridDrawWidth)
+                Using fill As New SolidBrush(ptTray.BeadColor) : e.Graphics.FillEllipse(fill, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointFirstRowPosY, pointGridDrawWidth, pointGridDrawWidth) : End Using
+                e.Graphics.DrawEllipse(pnPointCircle, ptsTray.PreviewBounds.Left + ptTray.Column * pointGridDrawWidth + singlDrawPointOffset + 1.0F, ptsTray.PreviewBounds.Top + ptTray.Row * pointGridDrawWidth * singlDrawY + pointFirstRowPosY, pointGridDrawWidth, pointGridDrawWidth)
 
             End If
         Next ptTray

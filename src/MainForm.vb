@@ -308,7 +308,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "FormBorderStyle=None対応"
-    Dim ct As Bitmap = Nothing '背景保存用
+    Dim imgBackGround As Bitmap = Nothing '背景保存用
     Dim g As Graphics
     Dim maskpath As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
 
@@ -326,8 +326,8 @@ Partial Public Class MainForm
 
         ' The frame is drawn once at the load-time client size. OnPaint only copies this bitmap,
         ' so a later size change would not be redrawn.
-        Me.ct = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
-        g = Graphics.FromImage(ct)
+        Me.imgBackGround = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
+        g = Graphics.FromImage(imgBackGround)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
         Dim aColor As Color = ColorTranslator.FromHtml("#73CBD6")
@@ -397,8 +397,8 @@ Partial Public Class MainForm
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        ' ct is only created after the startup dialog is accepted.
-        e.Graphics.DrawImage(ct, 0, 0, ct.Width, ct.Height)
+        ' imgBackGround is only created after the startup dialog is accepted.
+        e.Graphics.DrawImage(imgBackGround, 0, 0, imgBackGround.Width, imgBackGround.Height)
     End Sub
 
 #End Region

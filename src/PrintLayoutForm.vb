@@ -11,8 +11,8 @@ Partial Public Class PrintLayoutForm
 
     Private penMain As New Pen(Color.Black, 0.2F)
     Private penSub As New Pen(Color.LightGray, 0.2F)
-    Private brsElParts As New Pen(Color.Black, 0.2F)
-    Private dblNamesPosY As Single = 1
+    Private penElParts As New Pen(Color.Black, 0.2F)
+    Private dblFirstRowPosY As Single = 1
     Private dblBdSize As Single = 5
     Private fntTitle As Font
     Private brsTitle As SolidBrush
@@ -87,22 +87,22 @@ Partial Public Class PrintLayoutForm
 
     End Sub
 
-    Private Sub PrintSideView(ByVal e As PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
+    Private Sub PrintSideView(ByVal e As PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
         Dim n As Single
         Dim rectRect As RectangleF
         Dim ptMiddle As PointF
 
         ' A tray without a pattern prints nothing, not even its outline.
-        If Not oParent.HasPattern Then Return
+        If Not ptsTray.HasPattern Then Return
 
-        If Not oParent.Canvas.ShapeKey = "triangle-plate" AndAlso _
-           Not oParent.Canvas.ShapeKey = "square-plate" Then
+        If Not ptsTray.Canvas.ShapeKey = "triangle-plate" AndAlso _
+           Not ptsTray.Canvas.ShapeKey = "square-plate" Then
 
             n = 0
             ' For "square" the outline ellipse and pins move half a bead (2.5 mm) to the left.
-            If oParent.Canvas.ShapeKey = "square" Then n = Me.dblBdSize / 2
+            If ptsTray.Canvas.ShapeKey = "square" Then n = Me.dblBdSize / 2
 
-            rectRect = oParent.PreviewBounds
+            rectRect = ptsTray.PreviewBounds
             e.Graphics.DrawEllipse(Me.penMain, _
                                    rectRect.Left - n, rectRect.Top, _
                                    rectRect.Width, rectRect.Height)
@@ -122,14 +122,14 @@ Partial Public Class PrintLayoutForm
 
         End If
 
-        Select Case oParent.Canvas.ShapeKey
+        Select Case ptsTray.Canvas.ShapeKey
             Case "triangle", "triangle-plate", "square-plate", "square"
-                PrintSmallSideTriangle(e, oParent)
-                PrintHoleDrill(e, oParent)
+                PrintSmallSideTriangle(e, ptsTray)
+                PrintHoleDrill(e, ptsTray)
             Case "circle"
-                PrintHalfCircle(e, oParent)
+                PrintHalfCircle(e, ptsTray)
             Case "custom"
-                PrintLayoutCustom(e, oParent)
+                PrintLayoutCustom(e, ptsTray)
         End Select
     End Sub
 
@@ -137,12 +137,12 @@ Partial Public Class PrintLayoutForm
     ''' 11mm角トレイ
     ''' </summary>
     ''' <param name="e"></param>
-    ''' <param name="oParent"></param>
+    ''' <param name="ptsTray"></param>
     ''' <remarks></remarks>
-    Private Sub PrintSmallSideTriangle(ByVal e As PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
+    Private Sub PrintSmallSideTriangle(ByVal e As PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
 
         Dim dblLeft, dblRight, dblTop, dblBottom As Single
-        Dim rectArea As RectangleF = oParent.PreviewBounds
+        Dim rectArea As RectangleF = ptsTray.PreviewBounds
 
         ' For the top tray the frame spans 49.5 to 159.5 mm across and 39.2 to 152.5 mm down.
         dblLeft = rectArea.X - 1.5F
@@ -165,13 +165,13 @@ Partial Public Class PrintLayoutForm
 
     End Sub
 
-    Private Sub PrintHoleDrill(ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
+    Private Sub PrintHoleDrill(ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
 
         Dim n As Single, dblRowSpacePoints As Single
         Dim dblMarginLeft As Single, dblMarginRight As Single
         Dim el As Bead
 
-        Select Case oParent.Canvas.ShapeKey
+        Select Case ptsTray.Canvas.ShapeKey
             Case "triangle"
                 ' sin 30° × 5 = 2.5 mm, half a bead, so even rows are offset from odd rows.
                 dblMarginLeft = Math.Sin(Math.PI / 6) * Me.dblBdSize
@@ -180,7 +180,7 @@ Partial Public Class PrintLayoutForm
                 ' sin 60° ≈ 0.866 packs rows into a hex grid, giving a row pitch of about 4.33 mm.
                 dblRowSpacePoints = Math.Sin(Math.PI / 3)
                 ' Centres 23 rows vertically: (106 − 23 × 5 × 0.866) / 2 ≈ 3.2 mm.
-                Me.dblNamesPosY = (106 - 23 * Me.dblBdSize * dblRowSpacePoints) / 2
+                Me.dblFirstRowPosY = (106 - 23 * Me.dblBdSize * dblRowSpacePoints) / 2
 
             Case "triangle-plate"
                 dblMarginLeft = Math.Sin(Math.PI / 6) * Me.dblBdSize - Me.dblBdSize / 2
@@ -189,30 +189,30 @@ Partial Public Class PrintLayoutForm
                 dblRowSpacePoints = Math.Sin(Math.PI / 3)
                 ' With 28 rows this is (106 − 121.2) / 2 − 2.5 ≈ −10.1 mm, so the first row starts
                 ' above PreviewBounds.Top.
-                Me.dblNamesPosY = (106 - 28 * Me.dblBdSize * dblRowSpacePoints) / 2 - Me.dblBdSize / 2
+                Me.dblFirstRowPosY = (106 - 28 * Me.dblBdSize * dblRowSpacePoints) / 2 - Me.dblBdSize / 2
 
             Case "square-plate"
                 dblMarginLeft = -Me.dblBdSize / 2
                 dblMarginRight = dblMarginLeft
                 dblRowSpacePoints = 1
-                Me.dblNamesPosY = -Me.dblBdSize / 2 - 1.55F
+                Me.dblFirstRowPosY = -Me.dblBdSize / 2 - 1.55F
 
             Case "square"
                 dblMarginLeft = -Me.dblBdSize / 2
                 dblMarginRight = dblMarginLeft
                 dblRowSpacePoints = 1
-                Me.dblNamesPosY = 1
+                Me.dblFirstRowPosY = 1
 
             Case Else
                 dblMarginLeft = 0
                 dblMarginRight = 0
                 dblRowSpacePoints = 1
 
-                Me.dblNamesPosY = 1
+                Me.dblFirstRowPosY = 1
 
         End Select
 
-        For Each el In oParent.Canvas.Dimples
+        For Each el In ptsTray.Canvas.Dimples
             If el.BeadColor <> Color.Transparent Then
 
                 ' Even rows take the left margin and odd rows the right, which staggers alternate
@@ -225,14 +225,14 @@ Partial Public Class PrintLayoutForm
 
                 Using fill As New System.Drawing.SolidBrush(el.BeadColor)
                     e.Graphics.FillEllipse(fill, _
-                                           oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
-                                           oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
+                                           ptsTray.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
+                                           ptsTray.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblFirstRowPosY, _
                                            Me.dblBdSize, Me.dblBdSize)
                 End Using
 
-                e.Graphics.DrawEllipse(Me.brsElParts, _
-                                       oParent.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
-                                       oParent.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblNamesPosY, _
+                e.Graphics.DrawEllipse(Me.penElParts, _
+                                       ptsTray.PreviewBounds.Left + (el.Column * Me.dblBdSize) + n + 1, _
+                                       ptsTray.PreviewBounds.Top + ((el.Row * Me.dblBdSize) * dblRowSpacePoints) + Me.dblFirstRowPosY, _
                                        Me.dblBdSize, Me.dblBdSize)
 
             End If
@@ -240,7 +240,7 @@ Partial Public Class PrintLayoutForm
 
     End Sub
 
-    Private Sub PrintHalfCircle(ByVal e As PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
+    Private Sub PrintHalfCircle(ByVal e As PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
 
         Dim r As XmlReader = XmlReader.Create(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("PrileVan.xmlLayouts.xml"), New XmlReaderSettings With {.CloseInput = True})
 
@@ -253,7 +253,7 @@ Partial Public Class PrintLayoutForm
         Dim el As Bead
 
         'ページの真ん中
-        startPos = New PointF(oParent.PreviewBounds.Left + (oParent.PreviewBounds.Width / 2), oParent.PreviewBounds.Top + (oParent.PreviewBounds.Height / 2))
+        startPos = New PointF(ptsTray.PreviewBounds.Left + (ptsTray.PreviewBounds.Width / 2), ptsTray.PreviewBounds.Top + (ptsTray.PreviewBounds.Height / 2))
 
         With r
             ' Expects Layouts > Layout type="circle" > rows > row start="..." with the count as
@@ -287,7 +287,7 @@ Partial Public Class PrintLayoutForm
             .Close()
         End With
 
-        For Each el In oParent.Canvas.Dimples
+        For Each el In ptsTray.Canvas.Dimples
             If el.BeadColor <> Color.Transparent Then
 
                 ' Angle = 360 × ((Column − 1) + start) / count, so with count 12 and start 0.5,
@@ -298,7 +298,7 @@ Partial Public Class PrintLayoutForm
                 ' Row 0 sits on the tray centre and each later row is one bead pitch (5 mm)
                 ' further out before rotation.
                 Using fill As New System.Drawing.SolidBrush(el.BeadColor) : e.Graphics.FillEllipse(fill, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize) : End Using
-                e.Graphics.DrawEllipse(Me.brsElParts, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
+                e.Graphics.DrawEllipse(Me.penElParts, startPos.X - Me.dblBdSize / 2, startPos.Y - Me.dblBdSize / 2 - el.Row * Me.dblBdSize, Me.dblBdSize, Me.dblBdSize)
                 ' Undoes this bead's rotation, so each bead is turned from the unrotated matrix
                 ' rather than piling onto the previous bead's angle.
                 matWorld.RotateAt(-(360 * ((el.Column - 1) + rowTable(el.Row, 1))) / System.Math.Max(rowTable(el.Row, 0), 1), startPos)
@@ -312,7 +312,7 @@ Partial Public Class PrintLayoutForm
 
     End Sub
 
-    Private Sub PrintLayoutCustom(ByVal e As PrintPageEventArgs, ByVal oParent As TraySettingsPanel)
+    Private Sub PrintLayoutCustom(ByVal e As PrintPageEventArgs, ByVal ptsTray As TraySettingsPanel)
 
     End Sub
 

@@ -26,9 +26,9 @@ Public Class TrayControl
         InitializeTray("square")
     End Sub
 
-    Public Sub New(ByVal str As String)
+    Public Sub New(ByVal typ As String)
         InitializeComponent()
-        InitializeTray(str)
+        InitializeTray(typ)
     End Sub
 
     Private Sub InitializeTray(ByVal typ As String)

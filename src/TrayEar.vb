@@ -64,25 +64,14 @@ public class TrayEar
     private dragAngle as Double
     ' 路线
     private gpPath as GraphicsPath
-    ' 大小
-    private c1 as Single
-    private c2 as Single
     ' 画笔
     private linePen as Pen
-    ' 中心点
-    private centerPoint as PointF 
     ' 画布
     private canvas as Bitmap
     ' 画图
     private canvasGraphics as Graphics
     ' 矩阵
     private rotateMatrix as Matrix
-    private point1 as PointF
-    private point2 as PointF
-    private point3 as PointF
-    private DxM as PointF
-    private dRad as Single
-    private dRad1 as Single
     ' 父容器
     private parentTray as TrayControl
 

@@ -127,19 +127,19 @@ Public Class TraySettingsPanel
                     Me._canvas.ShapeKey = sTrayType
                     Dim r As Integer = 0
                     Dim c As Integer = 0
-                    Dim Cells As Bead
+                    Dim cell As Bead
 
                     ' Every pixel not equal to Color.Transparent becomes a bead at column c,
                     ' row r; a 10x10 image gives at most 100 beads.
                     While (r <= beads.Height - 1)
                         While (c <= beads.Width - 1)
 
-                            Cells = New Bead
-                            Cells.BeadColor = beads.GetPixel(c, r)
-                            If Cells.BeadColor <> Color.Transparent Then
-                                Cells.Column = c
-                                Cells.Row = r
-                                Me._canvas.Dimples.Add(Cells)
+                            cell = New Bead
+                            cell.BeadColor = beads.GetPixel(c, r)
+                            If cell.BeadColor <> Color.Transparent Then
+                                cell.Column = c
+                                cell.Row = r
+                                Me._canvas.Dimples.Add(cell)
                             End If
 
                             c = (c + 1)

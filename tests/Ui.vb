@@ -83,7 +83,7 @@ Friend Module Ui
         AddHandler timer.Tick,
             Sub()
                 ' The window is ready once its Load has drawn the frame, behind the licence dialog.
-                Dim main As MainForm = Global.BeadDesigner.My.Application.OpenForms.OfType(Of MainForm)().FirstOrDefault(Function(f) Not f.IsDisposed AndAlso Field(Of Bitmap)(f, "ct") IsNot Nothing)
+                Dim main As MainForm = Global.BeadDesigner.My.Application.OpenForms.OfType(Of MainForm)().FirstOrDefault(Function(f) Not f.IsDisposed AndAlso Field(Of Bitmap)(f, "imgBackGround") IsNot Nothing)
                 If main Is Nothing Then Exit Sub
                 timer.Stop()
                 Try
