@@ -41,31 +41,29 @@ public class TitledIconPanel
         Me.canvas.Dispose
         Me.canvas = new Bitmap(Math.Max(1, me.Size.Width), Math.Max(1, me.Size.Height))
         Me.canvasGraphics = Graphics.FromImage(Me.canvas)
-        If iconBitmap IsNot Nothing Then
-            ' Icon 12 px from the left, vertically centred: panel height 40 and icon 16 gives y =
-            ' 12.
-            Me.canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
-        End If
-        Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-            Me.canvasGraphics.DrawString(me.Text, me.Font, textBrush, New RectangleF(35, 0, Me.Width - 35, Me.Height), sf)
-        End Using
+        DrawCanvas
         MyBase.OnResize(e)
+    end sub
+
+    ''' <summary>
+    ''' Draws the canvas anew: the icon, if there is one, and the title.
+    ''' </summary>
+    private sub DrawCanvas()
+        canvasGraphics.Clear(Color.Transparent)
+        ' Icon 12 px from the left, vertically centred: panel height 40 and icon 16 gives y = 12.
+        If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage(iconBitmap, New PointF(12, (me.Height - iconBitmap.Height) / 2))
+        ' Text is centred in the area right of x = 35, which leaves room for the icon.
+        Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+            canvasGraphics.DrawString(me.Text, me.Font, textBrush, New RectangleF(35, 0, Me.Width - 35, Me.Height), sf)
+        End Using
     end sub
 
     ''' <summary>
     ''' 文本改变时
     ''' </summary>
     protected overrides sub OnTextChanged(byval e as EventArgs)
-        ' Text is centred in the area right of x = 35, which leaves room for the icon.
-        Dim rect As new RectangleF(35, 0, Me.Width - 35, Me.Height)
-        Dim sf As New StringFormat
-        sf.Alignment = StringAlignment.Center
-        sf.LineAlignment = StringAlignment.Center
         ' The canvas is drawn anew, icon and title, so the old title does not stay under the new.
-        canvasGraphics.Clear(Color.Transparent)
-        If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage(iconBitmap, New PointF(12, (me.Height - iconBitmap.Height) / 2))
-        canvasGraphics.DrawString(me.Text, me.Font, textBrush, rect, sf)
-        sf.Dispose
+        DrawCanvas
         Me.Invalidate
         MyBase.OnTextChanged(e)
     end sub
@@ -123,11 +121,7 @@ public class TitledIconPanel
        Set (ByVal value As Bitmap)
             iconBitmap = value
             ' The canvas is drawn anew at once, with the title and without the old icon.
-            canvasGraphics.Clear(Color.Transparent)
-            If iconBitmap IsNot Nothing Then canvasGraphics.DrawImage( iconBitmap, New PointF( 12, (me.Height - iconBitmap.Height) / 2))
-            Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-                canvasGraphics.DrawString(me.Text, me.Font, textBrush, New RectangleF(35, 0, Me.Width - 35, Me.Height), sf)
-            End Using
+            DrawCanvas
             Me.Invalidate
        End Set
     End Property
